@@ -1,0 +1,6 @@
+Imports System.IO.Path
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+End Class
