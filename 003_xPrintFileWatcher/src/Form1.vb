@@ -2,8 +2,8 @@ Imports System.IO
 
 Public Class Form1
 
-    Private WithEvents fws1 As New FileSystemWatcher
-    Private WithEvents fws2 As New FileSystemWatcher
+    Private WithEvents fws1 As New FileSystemWatcher With {.SynchronizingObject = Me}
+    Private WithEvents fws2 As New FileSystemWatcher With {.SynchronizingObject = Me}
 
     Private creationtime As Long
     Private xpsfilename As String
@@ -44,7 +44,7 @@ Public Class Form1
 
                     If fi.Length > 0 Then
                         Dim newproc As New Process
-                        newproc.StartInfo.FileName = Application.StartupPath & "\xprint.exe"
+                        newproc.StartInfo.FileName = IO.Path.Combine(Application.StartupPath, "xprint.exe")
                         If File.Exists(filename) Then
 
                                 ' Waits 1 ms per 40 bytes, capped at 3000; a 40,000-byte file
@@ -76,7 +76,7 @@ Public Class Form1
     End Sub
 
 
-    Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+    Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpClassName As String, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
 
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         NotifyIcon1.Visible = False
@@ -107,9 +107,9 @@ Public Class Form1
         Try
 
 
-            If IO.File.Exists(Application.StartupPath & "\Global.resx") Then
+            If IO.File.Exists(IO.Path.Combine(Application.StartupPath, "Global.resx")) Then
 
-                Dim RR As New System.Resources.ResXResourceReader(Application.StartupPath & "\Global.resx")
+                Dim RR As New System.Resources.ResXResourceReader(IO.Path.Combine(Application.StartupPath, "Global.resx"))
                 ' Entries are read by position: the two flags, then the drive letter. A fifth
                 ' entry overflows the array and lands in the Catch fallback.
                 Dim ss(3) As String

@@ -1,0 +1,54 @@
+Imports System.Threading
+
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>Answers the modal dialogs that the code under test opens (shared/NOTES.md).</summary>
+Module Dialogs
+
+    ''' <summary>Runs action; every 200 ms, answer gets the newest open form that is not
+    ''' one of those open before, and returns True once it has dealt with it.</summary>
+    Public Sub Answering(ByVal action As Action, ByVal answer As Func(Of Form, Boolean))
+        Dim before As New List(Of Form)
+        For Each f As Form In Application.OpenForms : before.Add(f) : Next
+        Dim t As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+                                   Dim f As Form = Application.OpenForms(i)
+                                   If Not before.Contains(f) AndAlso f.Visible AndAlso answer(f) Then t.Stop() : Return
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>Clicks the button with this text on the dialog.</summary>
+    Public Function Click(ByVal f As Form, ByVal text As String) As Boolean
+        For Each c As Control In All(f)
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then CType(c, Button).PerformClick() : Return True
+        Next
+        Return False
+    End Function
+
+    Public Iterator Function All(ByVal parent As Control) As IEnumerable(Of Control)
+        For Each c As Control In parent.Controls
+            Yield c
+            For Each d As Control In All(c) : Yield d : Next
+        Next
+    End Function
+
+    ''' <summary>Waits, pumping messages, until done is True or the time is up.</summary>
+    Public Function WaitFor(ByVal done As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+        Dim deadline As Date = Now.AddSeconds(seconds)
+        While Now < deadline
+            If done() Then Return True
+            Application.DoEvents()
+            Thread.Sleep(100)
+        End While
+        Return done()
+    End Function
+
+End Module
