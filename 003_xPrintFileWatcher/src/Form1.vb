@@ -53,7 +53,7 @@ Public Class Form1
                                 If timetosleep > 3000 Then timetosleep = 3000
                                 System.Threading.Thread.Sleep(timetosleep)
 
-                                newproc.StartInfo.Arguments = "_" & filename
+                                newproc.StartInfo.Arguments = """_" & filename & """"
                                 newproc.Start()
                                 prochandle = newproc.Handle
                                 creationtime = Now.Ticks
