@@ -48,7 +48,7 @@ Partial Public Class Form1
         Dim bmpfill As Bitmap
 
         Dim linecapz As AdjustableArrowCap
-        Dim Ax, Ay, Ex, Ey As Single
+        Dim Ax, Ay, Ex1, Ey As Single
         Dim eee As Integer
         Dim ColorMatrix As ColorMatrix
         Dim imageattr As ImageAttributes
@@ -230,7 +230,7 @@ Partial Public Class Form1
                         stopx = PathsCollection(highestlayer).PathPoints.GetUpperBound(0)
                         Ax = PathsCollection(highestlayer).PathPoints(stopx - 1).X
                         Ay = PathsCollection(highestlayer).PathPoints(stopx - 1).Y
-                        Ex = PathsCollection(highestlayer).PathPoints(stopx - 0).X
+                        Ex1 = PathsCollection(highestlayer).PathPoints(stopx - 0).X
                         Ey = PathsCollection(highestlayer).PathPoints(stopx - 0).Y
 
                         'only set SPen custom end cap here as will affect all remaining path drawing if set inside Sub update_highlight_coordinates()
@@ -244,7 +244,7 @@ Partial Public Class Form1
 
                         linecapz = New AdjustableArrowCap(svar * 1.0, svar)
                         SPen(highestlayer).CustomEndCap = linecapz
-                        bmGraphics1.DrawLine(SPen(highestlayer), Ax, Ay, Ex, Ey) 'arrow head pos changes with line direction
+                        bmGraphics1.DrawLine(SPen(highestlayer), Ax, Ay, Ex1, Ey) 'arrow head pos changes with line direction
 
                     Else
 
@@ -695,7 +695,7 @@ Partial Public Class Form1
             Dim myProcess As New System.Diagnostics.Process()
             ' The help file opens with whatever program the system associates with PDF. A missing
             ' file or a missing viewer is reported in the catch.
-            myProcess.StartInfo.FileName = Application.StartupPath() & "\Help_BelmeFen.pdf"
+            myProcess.StartInfo.FileName = System.IO.Path.Combine(Application.StartupPath(), "Help_BelmeFen.pdf")
             myProcess.Start()
             myProcess.Close()
 

@@ -369,7 +369,7 @@ Partial Public Class Form1
         ' so each row copies w * 3 bytes.
         Dim bmpdata1 As BitmapData = bmp.LockBits(rect1, Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format24bppRgb)
         Dim p1 As IntPtr = bmpdata1.Scan0
-        Dim a1 As Integer = p1.ToInt32
+        Dim a1 As Long = p1.ToInt64
         Dim l As Integer
         Dim spos1 As Integer
         Dim dpos1 As Integer
@@ -380,7 +380,7 @@ Partial Public Class Form1
 
         'copy the original bitmap into a buffer
         Dim stride1 As Integer = bmpdata1.Stride
-        Dim b1 As Integer = vimage.ibuff
+        Dim b1 As Long = vimage.ibuff
 
         For r = 0 To h - 1
             spos1 = r * stride1

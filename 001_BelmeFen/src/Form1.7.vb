@@ -482,7 +482,7 @@ Partial Public Class Form1
             pdfconversion(pth, filename)
             ToolStripStatusLabel1.Text = filename
             Application.DoEvents()
-            System.IO.File.Delete(tempfile)
+            System.IO.File.Delete(temp_file)
         Else
             ' When the flag is set, the page was already written straight to filename, so copying
             ' the temp file over it is skipped.
@@ -528,7 +528,8 @@ Partial Public Class Form1
     ''' </summary>
     Function create_vimage(ByVal bmp As Bitmap) As Integer
         Dim bmpdata As System.Drawing.Imaging.BitmapData
-        Dim i_y, v_y, w, h, v_stride, loc1, loc2, errorcode, v_head As Integer
+        Dim v_y, w, h, v_stride, errorcode As Integer
+        Dim i_y, loc1, loc2, v_head As Long
         Dim rawptr_head As IntPtr
         Dim bmp_rect As System.Drawing.Rectangle
 
@@ -541,9 +542,7 @@ Partial Public Class Form1
                 bmpdata = bmp.LockBits(bmp_rect, System.Drawing.Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format1bppIndexed)
                 ' Get the address of the first line.
                 rawptr_head = bmpdata.Scan0
-                ' ToInt32 throws OverflowException for an address wider than 32 bits, which lands
-                ' in the Catch below.
-                loc1 = rawptr_head.ToInt32()
+                loc1 = rawptr_head.ToInt64()
                 ' Allocate the vimage
                 victor.freeimage(victor.vimage)
                 errorcode = victor.allocimage(victor.vimage, w, h, 1)
@@ -572,7 +571,7 @@ Partial Public Class Form1
                     bmpdata = bmp.LockBits(bmp_rect, System.Drawing.Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format8bppIndexed)
                     ' Get the address of the first line.
                     rawptr_head = bmpdata.Scan0
-                    loc1 = rawptr_head.ToInt32()
+                    loc1 = rawptr_head.ToInt64()
                     ' Allocate the vimage
                     victor.freeimage(victor.vimage)
                     errorcode = victor.allocimage(victor.vimage, w, h, 8)
@@ -593,7 +592,7 @@ Partial Public Class Form1
                     bmpdata = bmp.LockBits(bmp_rect, System.Drawing.Imaging.ImageLockMode.ReadOnly, Drawing.Imaging.PixelFormat.Format24bppRgb)
                     ' Get the address of the first line.
                     rawptr_head = bmpdata.Scan0
-                    loc1 = rawptr_head.ToInt32()
+                    loc1 = rawptr_head.ToInt64()
                     ' Allocate the vimage
                     victor.freeimage(victor.vimage)
                     errorcode = victor.allocimage(victor.vimage, w, h, 24)

@@ -571,7 +571,7 @@ Partial Public Class Form1
         If PictureBox1.Cursor <> Cursors.Default Then setpointer()
     End Sub
 
-    Private Sub GroupBox5_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GroupBox5.Click
+    Private Sub GroupBox5_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GroupBox5.Click, MyBase.Click
         If PictureBox1.Cursor <> Cursors.Default Then setpointer()
     End Sub
 

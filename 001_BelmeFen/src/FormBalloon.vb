@@ -1,0 +1,4 @@
+Public Class FormBalloon
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class FormImage
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class FormPasswordEnter
+    Inherits System.Windows.Forms.Form
+
+End Class

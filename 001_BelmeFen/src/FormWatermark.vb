@@ -1,0 +1,4 @@
+Public Class FormWatermark
+    Inherits System.Windows.Forms.Form
+
+End Class
