@@ -40,6 +40,33 @@ Module Dialogs
         Next
     End Function
 
+    ''' <summary>The text of a message box (Mono keeps it in a field, not a control).</summary>
+    Public Function MessageText(ByVal f As Form) As String
+        Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(text Is Nothing, "", CStr(text.GetValue(f)))
+    End Function
+
+    ''' <summary>A private field of obj.</summary>
+    Public Function Field(ByVal obj As Object, ByVal name As String) As Object
+        Return obj.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(obj)
+    End Function
+
+    ''' <summary>Answers a file dialog: types the path, picks the filter (1-based), clicks button.</summary>
+    Public Function AnswerFileDialog(ByVal f As Form, ByVal path As String, ByVal filterindex As Integer, ByVal button As String) As Boolean
+        Dim boxes = All(f).OfType(Of ComboBox)().ToList()
+        If boxes.Count < 2 Then Return False
+        ' The dialog makes thumbnails of the images it lists on a thread that fails under Mono
+        ' if the dialog closes first, so the answer waits after choosing the filter.
+        If f.Tag Is Nothing Then
+            f.Tag = Now
+            boxes(0).SelectedIndex = filterindex - 1
+        End If
+        If Now < CDate(f.Tag).AddSeconds(1.5) Then Return False
+        boxes(1).Text = path
+        f.Tag = Nothing
+        Return Click(f, button)
+    End Function
+
     ''' <summary>Waits, pumping messages, until done is True or the time is up.</summary>
     Public Function WaitFor(ByVal done As Func(Of Boolean), ByVal seconds As Integer) As Boolean
         Dim deadline As Date = Now.AddSeconds(seconds)

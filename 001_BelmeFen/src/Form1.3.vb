@@ -33,11 +33,9 @@ Partial Public Class Form1
         End If
         If licensecode = "" Then demoversion = True Else checklicense()
 
-        If My.Application.CommandLineArgs.Count > 0 Then
-            openfile(My.Application.CommandLineArgs(0))
-        Else
-            startpage()
-        End If
+        ' A file that cannot be opened leaves the start page shown.
+        startpage()
+        If My.Application.CommandLineArgs.Count > 0 Then openfile(My.Application.CommandLineArgs(0))
     End Sub
 
     Private Sub Form1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
@@ -114,19 +112,27 @@ Partial Public Class Form1
         clearobjects()
         currentpage = pagenr
         Dim page As Image
+        Dim hres, vres As Single
         Dim pagefile As String = temp_pagefile & "_" & pagenr.ToString & ".bmp"
         If IO.File.Exists(pagefile) Then
             ' Read through a stream so that the file stays free for savepagesub to write again.
             page = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(pagefile)))
+            ' libgdiplus reads no resolution from a BMP, so it is taken from the file's header.
+            Dim prop As victor.BITMAPINFOHEADER
+            victor.bmpinfo(pagefile, prop)
+            hres = prop.biXPelsPerMeter / 39.366667
+            vres = prop.biYPelsPerMeter / 39.366667
         Else
             If asTIFF Then sourceimage.SelectActiveFrame(Imaging.FrameDimension.Page, pagenr - 1)
             page = sourceimage
+            hres = page.HorizontalResolution
+            vres = page.VerticalResolution
         End If
         originalbits = Image.GetPixelFormatSize(page.PixelFormat)
         ' ip is kept at 24 bits so that objects can be drawn on it; savepagesub brings it back
         ' to originalbits.
         Dim newpage As New Bitmap(page.Width, page.Height, Imaging.PixelFormat.Format24bppRgb)
-        newpage.SetResolution(page.HorizontalResolution, page.VerticalResolution)
+        newpage.SetResolution(hres, vres)
         Using g As Graphics = Graphics.FromImage(newpage)
             g.Clear(Color.White)
             g.DrawImage(page, 0, 0, page.Width, page.Height)
@@ -135,6 +141,17 @@ Partial Public Class Form1
         If Not ip Is Nothing Then ip.Dispose()
         ip = newpage
         showpage()
+    End Sub
+
+    ''' <summary>Saves an edited page as BMP with its resolution, which libgdiplus leaves out.</summary>
+    Sub savebmp(ByVal bmp As Bitmap, ByVal filename As String)
+        bmp.Save(filename, Imaging.ImageFormat.Bmp)
+        Using file As New IO.FileStream(filename, IO.FileMode.Open)
+            file.Seek(38, IO.SeekOrigin.Begin)
+            Dim writer As New IO.BinaryWriter(file)
+            writer.Write(CInt(bmp.HorizontalResolution * 39.366667))
+            writer.Write(CInt(bmp.VerticalResolution * 39.366667))
+        End Using
     End Sub
 
     ''' <summary>Drops every object of the page shown.</summary>

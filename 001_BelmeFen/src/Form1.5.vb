@@ -447,7 +447,7 @@ Partial Public Class Form1
 
 
                         ' The 8-bit page is written here and again by the general save below.
-                        ip.Save(temp_pagefile & "_" & currentpage.ToString & ".bmp", ImageFormat.Bmp)
+                        savebmp(ip, temp_pagefile & "_" & currentpage.ToString & ".bmp")
 
                         If vimage.buffwidth <> 0 Then
                             freeimage(vimage)
@@ -514,7 +514,7 @@ Partial Public Class Form1
             Catch ex As Exception
                 'continue
             End Try
-            ip.Save(temp_pagefile & "_" & currentpage.ToString & ".bmp", saveformat)
+            savebmp(ip, temp_pagefile & "_" & currentpage.ToString & ".bmp")
 
             Application.DoEvents()
 
@@ -734,8 +734,12 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>Drops the current page's edited copy and shows the page from the source again.</summary>
     Sub restorepage()
-
+        Dim pagefile As String = temp_pagefile & "_" & currentpage.ToString & ".bmp"
+        If File.Exists(pagefile) Then File.Delete(pagefile)
+        openpage(currentpage)
+        RestoreCurrentPageToolStripMenuItem.Enabled = False
     End Sub
 
 #End Region

@@ -131,7 +131,7 @@ Partial Public Class Form1
                 ' The page is written as a BMP named from temp_pagefile, an underscore and the
                 ' page number, and openpage then reloads it; page 3 goes to a name ending in
                 ' "_3.bmp".
-                bmp_save_with_proper_dpi.Save(temp_pagefile & "_" & currentpage.ToString & ".bmp", fmt_for_save)
+                savebmp(bmp_save_with_proper_dpi, temp_pagefile & "_" & currentpage.ToString & ".bmp")
                 Application.DoEvents()
                 ' Emptying the overlay slots lets completepath2 reuse slots from 0 again.
                 Array.Clear(bmp_insert, 0, 999)
