@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 Imports BelmeFen
 
-Public Class BelmeFenTests
+Partial Public Class BelmeFenTests
     Implements IDisposable
 
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "belmefen" & Guid.NewGuid().ToString("N"))

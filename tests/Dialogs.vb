@@ -10,11 +10,15 @@ Module Dialogs
     Public Sub Answering(ByVal action As Action, ByVal answer As Func(Of Form, Boolean))
         Dim before As New List(Of Form)
         For Each f As Form In Application.OpenForms : before.Add(f) : Next
+        ' A dialog is answered once it has been up for 400 ms, when Mono has set it up.
+        Dim seen As New Dictionary(Of Form, Date)
         Dim t As New Windows.Forms.Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
                                    Dim f As Form = Application.OpenForms(i)
-                                   If Not before.Contains(f) AndAlso f.Visible AndAlso answer(f) Then t.Stop() : Return
+                                   If before.Contains(f) OrElse Not f.Visible Then Continue For
+                                   If Not seen.ContainsKey(f) Then seen(f) = Now
+                                   If Now >= seen(f).AddMilliseconds(400) AndAlso answer(f) Then t.Stop() : Return
                                Next
                            End Sub
         t.Start()

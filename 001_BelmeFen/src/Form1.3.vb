@@ -13,8 +13,8 @@ Partial Public Class Form1
         drawcolor = LabelDrawColor.BackColor
         fillcolor = LabelFillColor.BackColor
         highlightcolor = LabelHighlightColor.BackColor
-        linethickness = Val(ComboBoxThickness.Text)
-        If linethickness <= 0 Then linethickness = 2
+        ComboBoxThickness.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "8", "10"})
+        ComboBoxThickness.SelectedIndex = 1
         stamp_defaults = "APPROVED;REJECTED;CONFIDENTIAL;DRAFT;RECEIVED [D];COPY"
         laststamp = 0
         TransparencyStamps = 0

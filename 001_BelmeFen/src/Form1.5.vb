@@ -119,7 +119,7 @@ Partial Public Class Form1
                     Dim gr1a As Graphics
 
                     ' The cut-out size is the picture size converted to page pixels.
-                    bmp1 = New Bitmap((pict(highestlayer).Width * hresipfactor), (pict(highestlayer).Height * vresipfactor), PixelFormat.Format24bppRgb)
+                    bmp1 = New Bitmap((pict(highestlayer).Width * hresipfactor), (pict(highestlayer).Height * vresipfactor), PixelFormat.Format32bppArgb)
                     gr1a = Graphics.FromImage(bmp1)
 
                     gr1a.Clear(Color.White)

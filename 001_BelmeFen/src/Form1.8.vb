@@ -46,6 +46,7 @@ Partial Public Class Form1
             Dim yreso As Integer
             yreso = ip.HorizontalResolution / 100
             bmp_save_with_proper_dpi = New Bitmap(rect_to_crop_from.Width * xreso, rect_to_crop_from.Height * yreso, Imaging.PixelFormat.Format24bppRgb)
+            bmp_save_with_proper_dpi.SetResolution(ip.HorizontalResolution, ip.VerticalResolution)
 
             Dim g_save As Graphics
             g_save = Graphics.FromImage(bmp_save_with_proper_dpi)
@@ -375,7 +376,7 @@ Partial Public Class Form1
             psize = pth2.GetBounds.Size
             ' The bitmap is the path bounds plus a 10-unit margin on each side, times conversion.
             ' Bounds of 100 by 50 give a 240 by 140 pixel bitmap.
-            destbmp = New Bitmap(CInt((psize.Width + 20) * conversion), CInt((psize.Height + 20) * conversion), Imaging.PixelFormat.Format24bppRgb)
+            destbmp = New Bitmap(CInt((psize.Width + 20) * conversion), CInt((psize.Height + 20) * conversion), Imaging.PixelFormat.Format32bppArgb)
 
 
             offx = pth2.GetBounds.X

@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Asks for the hatch pattern of a path fill; completepath2 reads ListBoxHatchPattern's index
 ''' (0 Cross, 1 Horizontal, 2 Vertical, 3 Forward Diagonal, 4 Backward Diagonal) and
-''' CheckBoxHatchDrawBorder after the dialog closes. OK leaves "OK" in Tag, Cancel "".
+''' CheckBoxHatchDrawBorder after the dialog closes; it stores the hatch only while Tag is "",
+''' which OK leaves and Cancel changes to "Cancel".
 ''' </summary>
 Public Class FormHatchFill
     Inherits System.Windows.Forms.Form
@@ -32,13 +33,12 @@ Public Class FormHatchFill
     End Sub
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
-        Me.Tag = "OK"
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
-        Me.Tag = ""
-        Me.Hide()
+        Me.Tag = "Cancel"
+        Me.Close()
     End Sub
 
 End Class

@@ -24,7 +24,7 @@ Public Class FormSpecialCharacter
     End Sub
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click, ListBoxChars.DoubleClick
-        Me.Hide()
+        Me.Close()
     End Sub
 
 End Class

@@ -122,7 +122,7 @@ Public Class FormStamp
 
         ' The margins leave room for the corner arcs and pen, drawn from 3*fact to columns +
         ' 6*fact.
-        bmp = New System.Drawing.Bitmap(CInt(sf.Width + CSng(17 * fact)), CInt(sf.Height + CSng(14 * fact)), Imaging.PixelFormat.Format24bppRgb)
+        bmp = New System.Drawing.Bitmap(CInt(sf.Width + CSng(17 * fact)), CInt(sf.Height + CSng(14 * fact)), Imaging.PixelFormat.Format32bppArgb)
         g = System.Drawing.Graphics.FromImage(bmp)
 
         columns = CInt(sf.Width + CSng(6 * fact))

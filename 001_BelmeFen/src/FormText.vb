@@ -112,7 +112,7 @@ Public Class FormText
                 End If
                 Dim stringsize As SizeF = gfx1_insert.MeasureString(TextBox1.Text, fnt1)
 
-                Dim bmp_insert_temp As Bitmap = New Bitmap(CInt(stringsize.Width + 5), CInt(stringsize.Height + 5), System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+                Dim bmp_insert_temp As Bitmap = New Bitmap(CInt(stringsize.Width + 5), CInt(stringsize.Height + 5), System.Drawing.Imaging.PixelFormat.Format32bppArgb)
                 gfx1_insert = Graphics.FromImage(bmp_insert_temp)
                 gfx1_insert.Clear(LabelColorBackground.BackColor)
 
