@@ -177,9 +177,12 @@ Partial Public Class Form1
         ButtonSendtoBack.Enabled = False
     End Sub
 
-    ''' <summary>Shows ip at 100 pixels per inch and sets the page buttons.</summary>
+    ''' <summary>
+    ''' Shows ip at 100 pixels per inch and sets the page buttons. The copy shown has an alpha
+    ''' channel: under Mono a 24-bit image stops being drawn once a see-through object is on it.
+    ''' </summary>
     Sub showpage()
-        Dim shown As New Bitmap(CInt(ip.Width * 100 / ip.HorizontalResolution), CInt(ip.Height * 100 / ip.VerticalResolution), Imaging.PixelFormat.Format24bppRgb)
+        Dim shown As New Bitmap(CInt(ip.Width * 100 / ip.HorizontalResolution), CInt(ip.Height * 100 / ip.VerticalResolution), Imaging.PixelFormat.Format32bppArgb)
         Using g As Graphics = Graphics.FromImage(shown)
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
             g.DrawImage(ip, 0, 0, shown.Width, shown.Height)

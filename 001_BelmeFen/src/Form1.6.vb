@@ -92,7 +92,7 @@ Partial Public Class Form1
                             G.DrawImage(pict(drawpicture).Image, myRectangle, 0, 0, pict(drawpicture).Image.Width, pict(drawpicture).Image.Height, GraphicsUnit.Pixel, imgAttribute)
                         Else
                             'Draw solid color
-                            G.DrawImage(pict(drawpicture).Image, pict(drawpicture).Left, pict(drawpicture).Top)
+                            G.DrawImage(pict(drawpicture).Image, pict(drawpicture).Bounds)
                         End If
                     End If
                 End If
