@@ -26,6 +26,9 @@ Partial Public Class BelmeFenTests
         form.OpenFileDialog1.InitialDirectory = folder
         form.SaveFileDialog1.InitialDirectory = folder
         Answering(Sub() form.Show(), Function(d) d.Text = "Open File" AndAlso Click(d, "OK"))
+        ' FormText and the other inserting forms place a new object 50 units right of the window's
+        ' left edge, so the window stays at the left of the screen.
+        form.Location = Point.Empty
         Return form
     End Function
 
@@ -128,7 +131,10 @@ Partial Public Class BelmeFenTests
 
     ''' <summary>Puts a black 40 x 40 pixel picture on the page at (30, 20) on screen.</summary>
     Private Sub AddBlackObject()
-        Dim picture As Bitmap = MakePage(Color.Black).Clone(New Rectangle(0, 0, 40, 40), Imaging.PixelFormat.Format24bppRgb)
+        Dim picture As New Bitmap(40, 40, Imaging.PixelFormat.Format32bppArgb)
+        Using g As Graphics = Graphics.FromImage(picture)
+            g.Clear(Color.Black)
+        End Using
         picture.SetResolution(200, 200)
         currentpict = 0
         bmp_insert(0) = picture

@@ -297,6 +297,90 @@ Partial Public Class Form1
 
     #Region " Objects "
 
+    Private Sub ButtonDrawText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDrawText.Click
+        If draw = "path" Then completepath2("")
+        frmText.Show()
+    End Sub
+
+    Private Sub ButtonDrawStamp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDrawStamp.Click
+        If draw = "path" Then completepath2("")
+        frmStamp.Show()
+    End Sub
+
+    Private Sub ButtonDrawBallon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDrawBallon.Click
+        If draw = "path" Then completepath2("")
+        frmBalloon.Show()
+    End Sub
+
+    Private Sub ButtonDrawImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDrawImage.Click
+        If draw = "path" Then completepath2("")
+        frmImage.Show()
+    End Sub
+
+    Private Sub ButtonDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDelete.Click
+        deleteobject(currentpict)
+    End Sub
+
+    Private Sub ButtonTransparency_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTransparency.Click
+        If currentpict < 0 Then Exit Sub
+        If frmTransparency.ComboBoxTransparency.Items.Count = 0 Then
+            For percent As Integer = 0 To 90 Step 10
+                frmTransparency.ComboBoxTransparency.Items.Add(percent.ToString)
+            Next
+        End If
+        frmTransparency.ComboBoxTransparency.Text = Val(wininfo(currentpict, 2)).ToString
+        frmTransparency.Tag = ""
+        frmTransparency.ShowDialog()
+        If frmTransparency.Tag <> "OK" Then Exit Sub
+        wininfo(currentpict, 2) = Val(frmTransparency.ComboBoxTransparency.Text).ToString
+        ' A see-through object is drawn blended by PictureBox1_Paint instead of as a control.
+        If Val(wininfo(currentpict, 2)) > 0 Then pict(currentpict).Visible = False
+        PictureBox1.Refresh()
+    End Sub
+
+#Region " Rotation "
+
+    Private Sub ButtonRotate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRotate.Click
+        ContextMenuStrip1.Show(ButtonRotate, 0, ButtonRotate.Height)
+    End Sub
+
+    ''' <summary>Turns the current object counter-clockwise by angle degrees, as rotateperline does.</summary>
+    Sub rotateobject(ByVal angle As Single)
+        If currentpict < 0 OrElse bmp_insert(currentpict) Is Nothing Then Exit Sub
+        bmp_insert(currentpict) = rotateimage(angle)
+        Dim xreso As Integer = bmp_insert(currentpict).HorizontalResolution / 100
+        pict(currentpict).Image = bmp_insert(currentpict)
+        pict(currentpict).Width = bmp_insert(currentpict).Width / xreso
+        pict(currentpict).Height = bmp_insert(currentpict).Height / xreso
+        PictureBox1.Refresh()
+    End Sub
+
+    Private Sub RotateObject90DegreesClockwiseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RotateObject90DegreesClockwiseToolStripMenuItem.Click
+        rotateobject(270)
+    End Sub
+
+    Private Sub RotateObject90DegreesCounterClockwiseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RotateObject90DegreesCounterClockwiseToolStripMenuItem.Click
+        rotateobject(90)
+    End Sub
+
+    Private Sub RotateObject180DegreesUpsideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RotateObject180DegreesUpsideToolStripMenuItem.Click
+        rotateobject(180)
+    End Sub
+
+    Private Sub RotateObjectClockwiseSpecifyAngleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RotateObjectClockwiseSpecifyAngleToolStripMenuItem.Click, RotateObjectCounterClockwiseSpecifyAngleToolStripMenuItem.Click
+        Dim angle As Single = Val(InputBox("Please enter the angle in degrees.", "Rotate Object"))
+        If angle = 0 Then Exit Sub
+        If sender Is RotateObjectClockwiseSpecifyAngleToolStripMenuItem Then angle = 360 - angle
+        rotateobject(angle)
+    End Sub
+
+    Private Sub CancelRotationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelRotationToolStripMenuItem.Click
+        If draw = "rotate" Then setpointer()
+    End Sub
+
+#End Region
+
+
     ''' <summary>
     ''' Deletes object n: its picture stays, hidden and disabled, and its bitmap and kind are
     ''' cleared so that every loop skips it.

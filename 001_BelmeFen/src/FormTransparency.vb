@@ -6,12 +6,13 @@ Public Class FormTransparency
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         Me.Tag = "OK"
-        ' Hide keeps the form alive so the caller can read Tag and the selection afterwards.
-        Me.Hide()
+        ' Closing a form shown with ShowDialog keeps it alive, so the caller can read Tag and the
+        ' selection afterwards; Hide would leave the main window disabled under Mono.
+        Me.Close()
     End Sub
 
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
         Me.Tag = "Cancel"
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class
