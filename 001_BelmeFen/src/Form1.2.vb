@@ -181,7 +181,7 @@ Partial Public Class Form1
                     g.Clear(highlightcolor)
                 End Using
                 bmp.SetResolution(100, 100)
-                newobject(bmp, "highlight", "50", "1", r.Location)
+                newobject(bmp, "highlight", "50", "0", "1", r.Location)
                 SBrush(currentpict) = New SolidBrush(highlightcolor)
             Case "bullet"
                 Dim bmp As New Bitmap(12, 12)
@@ -190,7 +190,7 @@ Partial Public Class Form1
                     If CheckBoxFillBullet.Checked Then g.FillEllipse(New SolidBrush(drawcolor), 3, 3, 6, 6) Else g.DrawEllipse(New Pen(drawcolor, 1), 3, 3, 6, 6)
                 End Using
                 bmp.SetResolution(100, 100)
-                newobject(bmp, "bullet", "0", "0", New Point(e.X - 6, e.Y - 6))
+                newobject(bmp, "bullet", "0", "0", "0", New Point(e.X - 6, e.Y - 6))
                 SFillPath(currentpict) = CheckBoxFillBullet.Checked
                 SBrush(currentpict) = New SolidBrush(drawcolor)
                 SPen(currentpict) = New Pen(drawcolor, 1)
@@ -203,7 +203,7 @@ Partial Public Class Form1
                     g.Clear(If(RadioButtonRedactWhite.Checked, Color.White, Color.Black))
                 End Using
                 bmp.SetResolution(96 * factor, 96 * factor)
-                newobject(bmp, "bmp1", "0", "0", r.Location)
+                newobject(bmp, "bmp1", "0", "0", "0", r.Location)
             Case "copy"
                 If r.Width < 2 Or r.Height < 2 Then Exit Sub
                 Dim x As Single = ip.HorizontalResolution / 100, y As Single = ip.VerticalResolution / 100
@@ -221,15 +221,15 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Makes bmp a new object of the given kind in the lowest empty slot, at where (in PictureBox1's
-    ''' units), with a transparency percent and "1" when it may set transparency.
+    ''' units), with a transparency percent and "1" when it may rotate or set transparency.
     ''' </summary>
-    Sub newobject(ByVal bmp As Bitmap, ByVal kind As String, ByVal transparency As String, ByVal maytransparency As String, ByVal where As Point)
+    Sub newobject(ByVal bmp As Bitmap, ByVal kind As String, ByVal transparency As String, ByVal mayrotate As String, ByVal maytransparency As String, ByVal where As Point)
         previouspict = currentpict
         currentpict = Array.FindIndex(bmp_insert, Function(b) b Is Nothing)
         bmp_insert(currentpict) = bmp
         wininfo(currentpict, 2) = transparency
         wininfo(currentpict, 4) = kind
-        wininfo(currentpict, 5) = "0"
+        wininfo(currentpict, 5) = mayrotate
         wininfo(currentpict, 6) = "0"
         wininfo(currentpict, 7) = maytransparency
         createpicturebox(where.X, where.Y)
@@ -256,7 +256,7 @@ Partial Public Class Form1
         destbmp.MakeTransparent(almostwhite)
         destbmp.SetResolution(192, 192)
         Dim offset As New Point(CInt(bounds.X) - 10, CInt(bounds.Y) - 10)
-        newobject(destbmp, If(drawcolor.ToArgb = Color.Black.ToArgb, "freehand1", "freehand"), "0", "1", offset)
+        newobject(destbmp, If(drawcolor.ToArgb = Color.Black.ToArgb, "freehand1", "freehand"), "0", "0", "1", offset)
         SPathOffset(currentpict) = offset
         PathsCollection(currentpict) = DirectCast(pth2.Clone(), GraphicsPath)
         PointsCollection(currentpict) = points(points.Length - 1)

@@ -50,15 +50,7 @@ Public Class FormBalloon
             g.DrawString(TextBox1.Text, font, Brushes.Black, body.X + margin, body.Y + margin)
         End Using
         bmp.SetResolution(96 * factor, 96 * factor)
-        previouspict = currentpict
-        currentpict = Array.FindIndex(bmp_insert, Function(b) b Is Nothing)
-        bmp_insert(currentpict) = bmp
-        wininfo(currentpict, 2) = "0"
-        wininfo(currentpict, 4) = "bmp1"
-        wininfo(currentpict, 5) = "1"
-        wininfo(currentpict, 6) = "0"
-        wininfo(currentpict, 7) = "1"
-        frmMain.createpicturebox(-frmMain.PictureBox1.Left, -frmMain.PictureBox1.Top)
+        frmMain.newobject(bmp, "bmp1", "0", "1", "1", New Point(-frmMain.PictureBox1.Left, -frmMain.PictureBox1.Top))
         Me.Hide()
     End Sub
 

@@ -59,15 +59,7 @@ Public Class FormImage
             g.DrawImage(picture, 0, 0, bmp.Width, bmp.Height)
         End Using
         bmp.SetResolution(96 * factor, 96 * factor)
-        previouspict = currentpict
-        currentpict = Array.FindIndex(bmp_insert, Function(b) b Is Nothing)
-        bmp_insert(currentpict) = bmp
-        wininfo(currentpict, 2) = "0"
-        wininfo(currentpict, 4) = "bmp"
-        wininfo(currentpict, 5) = "1"
-        wininfo(currentpict, 6) = "0"
-        wininfo(currentpict, 7) = "1"
-        frmMain.createpicturebox(-frmMain.PictureBox1.Left, -frmMain.PictureBox1.Top)
+        frmMain.newobject(bmp, "bmp", "0", "1", "1", New Point(-frmMain.PictureBox1.Left, -frmMain.PictureBox1.Top))
         Me.Hide()
     End Sub
 
