@@ -95,7 +95,6 @@ Partial Public Class BelmeFenTests
     Private Sub DragObject(ByVal dx As Integer, ByVal dy As Integer)
         Dim p As PictureBox = pict(currentpict)
         For Each e As String In {"OnMouseDown", "OnMouseUp"}
-            Dim where As Integer = If(e = "OnMouseDown", 5, 0)
             GetType(Control).GetMethod(e, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5 + If(e = "OnMouseUp", dx, 0), 5 + If(e = "OnMouseUp", dy, 0), 0)})
         Next
     End Sub

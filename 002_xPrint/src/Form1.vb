@@ -166,9 +166,9 @@ Partial Class Form1
 
     ''' <summary>
     ''' Puts page pagenr into victor.vimage at the chosen resolution, in full colour or at the
-    ''' chosen colour depth, and returns its bits per pixel.
+    ''' chosen colour depth.
     ''' </summary>
-    Function pagetovimage(ByVal pagenr As Integer, ByVal fullcolor As Boolean) As Integer
+    Sub pagetovimage(ByVal pagenr As Integer, ByVal fullcolor As Boolean)
         Dim dpi As Integer = resolution()
         Dim source As Bitmap = pages(pagenr - 1)
         Dim w As Integer = CInt(source.Width * dpi / source.HorizontalResolution)
@@ -188,20 +188,19 @@ Partial Class Form1
             page.UnlockBits(data)
         End Using
         victor.tiffsetxyresolution(dpi, dpi, 2)
-        If fullcolor Or ComboBoxColorDepth.SelectedIndex = 2 Then Return 24
+        If fullcolor Or ComboBoxColorDepth.SelectedIndex = 2 Then Exit Sub
         victor.allocimage(victor.vimage2, w, h, 8)
         victor.colortogray(victor.vimage, victor.vimage2)
         If ComboBoxColorDepth.SelectedIndex = 1 Then
             victor.allocimage(victor.vimage, w, h, 8)
             victor.copyimage(victor.vimage2, victor.vimage)
-            Return 8
+            Exit Sub
         End If
         victor.allocimage(victor.vimage3, w, h, 1)
         victor.convert8bitto1bit(1, victor.vimage2, victor.vimage3)
         victor.allocimage(victor.vimage, w, h, 1)
         victor.copyimage(victor.vimage3, victor.vimage)
-        Return 1
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Writes pages first to last into filename, a TIFF (LZW) or, by its extension, a PDF (PDF/A
@@ -228,7 +227,7 @@ Partial Class Form1
             End If
         End If
         For n As Integer = first To last
-            Dim bits As Integer = pagetovimage(n, except.Contains(n))
+            pagetovimage(n, except.Contains(n))
             If document Is Nothing Then
                 victor.savetifpage(filename, victor.vimage, 81, 0)
             Else
