@@ -92,6 +92,24 @@ Partial Public Class BelmeFenTests
         Assert.True(Same(Color.White, ip.GetPixel(area.Left * 2 + 110, area.Top * 2 + 70)))
     End Sub
 
+    <Fact>
+    Public Sub AClipboardImageThatCannotBeReadHereGivesAMessage()
+        WhitePage()
+        Dim file As String = IO.Path.Combine(folder, "clip.png")
+        Dim picture As New Bitmap(20, 20)
+        picture.Save(file, Imaging.ImageFormat.Png)
+        ' Another program's PNG, which Mono's Clipboard.GetImage cannot read.
+        Dim xclip As Process = Process.Start(New ProcessStartInfo("xclip", "-quiet -selection clipboard -t image/png -i """ & file & """") With {.UseShellExecute = False, .RedirectStandardError = True})
+        Try
+            Threading.Thread.Sleep(1000)
+            form.ButtonDrawImage.PerformClick()
+            Dim image As FormImage = Dialog(Of FormImage)("frmImage")
+            Assert.StartsWith("Image: Cannot read the image on the clipboard.", Messages(Sub() image.ButtonClipboard.PerformClick()))
+        Finally
+            xclip.Kill()
+        End Try
+    End Sub
+
     Private Sub DragObject(ByVal dx As Integer, ByVal dy As Integer)
         Dim p As PictureBox = pict(currentpict)
         For Each e As String In {"OnMouseDown", "OnMouseUp"}

@@ -99,6 +99,23 @@ Partial Public Class BelmeFenTests
     End Sub
 
     <Fact>
+    Public Sub ABmpOpensAndSavesAtTheResolutionOfItsHeader()
+        Start()
+        Dim file As String = Path.Combine(folder, "page.bmp")
+        Using page As Bitmap = MakePage(Color.Teal)
+            page.SetResolution(72, 72)
+            form.savebmp(page, file)
+        End Using
+        Assert.Equal("", Messages(Sub() form.openfile(file)))
+        Assert.Equal(72, CInt(ip.HorizontalResolution))
+        Dim tiff As String = Path.Combine(folder, "page.tif")
+        SaveAs(form.SaveFileToolStripMenuItem, tiff, 2)
+        Dim x, y, unit As Integer
+        victor.tiffgetxyresolutionpagebyindex(tiff, x, y, unit, 0)
+        Assert.Equal(72, x)
+    End Sub
+
+    <Fact>
     Public Sub PageButtonsMoveThroughThePages()
         Start()
         form.openfile(MakeTiff(Color.Red, Color.Lime, Color.Blue))
@@ -191,6 +208,41 @@ Partial Public Class BelmeFenTests
         Assert.StartsWith("%PDF", text)
         Assert.Equal(3, System.Text.RegularExpressions.Regex.Matches(text, "/Type\s*/Page\b").Count)
         Assert.Matches("/MediaBox\s*\[0 0 144 108\]", text)
+    End Sub
+
+    <Fact>
+    Public Sub ABlackLineKeepsAOneBitPageOneBitAndARedLineMakesItEightBit()
+        Start()
+        form.openfile(MakeTiff(Color.White))
+        Dim mono As String = Path.Combine(folder, "mono.tif")
+        SaveAs(form.SaveFileToolStripMenuItem, mono, 3)
+        form.openfile(mono)
+        Dim info As victor.TiffData
+        For Each c As Color In {Color.Black, Color.Red}
+            form.ButtonDrawLine.PerformClick()
+            form.ColorDialog1.Color = c
+            Answering(Sub() form.ButtonSelectDrawColor.PerformClick(), Function(d) Click(d, "OK"))
+            Drag(20, 50, 150, 50)
+            form.ButtonCommit.PerformClick()
+            Dim saved As String = Path.Combine(folder, c.Name & ".tif")
+            SaveAs(form.SaveFileToolStripMenuItem, saved, 2)
+            victor.tiffinfopagebyindex(saved, info, 0)
+            Assert.Equal(If(c = Color.Black, 1, 8), info.vbitcount)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SaveFileWritesPdfForAPdfNameUnderAllFilesAndPngForAPngNameUnderPdf()
+        Start()
+        form.openfile(MakeTiff(Color.Red))
+        Dim pdf As String = Path.Combine(folder, "all.pdf")
+        SaveAs(form.SaveFileToolStripMenuItem, pdf, 1)
+        Assert.StartsWith("%PDF", IO.File.ReadAllText(pdf))
+        Dim png As String = Path.Combine(folder, "page.png")
+        SaveAs(form.SaveFileToolStripMenuItem, png, 4)
+        Using saved As New Bitmap(png)
+            Assert.Equal(Imaging.ImageFormat.Png, saved.RawFormat)
+        End Using
     End Sub
 
     <Theory>

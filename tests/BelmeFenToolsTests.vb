@@ -98,12 +98,15 @@ Partial Public Class BelmeFenTests
     Public Sub HighlightIsSeeThroughAndMergedInItsColour()
         WhitePage()
         form.ButtonDrawHighlight.PerformClick()
+        Assert.True(form.GroupBox3.Visible)
+        form.ColorDialog1.Color = Color.Cyan
+        Answering(Sub() form.ButtonSelectHighlightColor.PerformClick(), Function(d) Click(d, "OK"))
         Drag(20, 20, 100, 60)
         Assert.Equal("highlight", wininfo(currentpict, 4))
         Assert.Equal("50", wininfo(currentpict, 2))
         Assert.False(pict(currentpict).Visible)
         Commit()
-        Assert.True(Same(form.LabelHighlightColor.BackColor, ip.GetPixel(120, 80)))
+        Assert.True(Same(Color.Cyan, ip.GetPixel(120, 80)))
         Assert.True(Same(Color.White, ip.GetPixel(250, 80)))
     End Sub
 

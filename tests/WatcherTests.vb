@@ -43,7 +43,7 @@ Public Class WatcherTests
     Private Sub StopXPrint()
         For Each d As String In Directory.GetDirectories("/proc")
             Try
-                If File.ReadAllText(Path.Combine(d, "cmdline")).Contains("xprint.exe") Then Process.GetProcessById(CInt(Path.GetFileName(d))).Kill()
+                If File.ReadAllText(Path.Combine(d, "cmdline")).Contains(Path.Combine(folder, "xprint.exe")) Then Process.GetProcessById(CInt(Path.GetFileName(d))).Kill()
             Catch ex As Exception
             End Try
         Next

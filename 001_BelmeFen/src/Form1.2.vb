@@ -23,7 +23,7 @@ Partial Public Class Form1
             End If
         Next
         Dim drawing As Boolean = Array.IndexOf(New String() {"line", "arrow", "freehand", "rectangle", "ellipse", "bullet", "path"}, draw) >= 0
-        GroupBox3.Visible = drawing
+        GroupBox3.Visible = drawing Or draw = "highlight"
         GroupBox4.Visible = drawing
     End Sub
 

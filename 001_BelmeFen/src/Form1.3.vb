@@ -114,21 +114,33 @@ Partial Public Class Form1
         Dim page As Image
         Dim hres, vres As Single
         Dim pagefile As String = temp_pagefile & "_" & pagenr.ToString & ".bmp"
+        Dim bmpfile As String = pagefile
         If IO.File.Exists(pagefile) Then
             ' Read through a stream so that the file stays free for savepagesub to write again.
             page = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(pagefile)))
-            ' libgdiplus reads no resolution from a BMP, so it is taken from the file's header.
-            Dim prop As victor.BITMAPINFOHEADER
-            victor.bmpinfo(pagefile, prop)
-            hres = prop.biXPelsPerMeter / 39.366667
-            vres = prop.biYPelsPerMeter / 39.366667
         Else
             If asTIFF Then sourceimage.SelectActiveFrame(Imaging.FrameDimension.Page, pagenr - 1)
             page = sourceimage
             hres = page.HorizontalResolution
             vres = page.VerticalResolution
+            originalbits = Image.GetPixelFormatSize(page.PixelFormat)
+            ' libgdiplus decodes 1-bit TIFF pages as 24-bit, so the bit count is read from the TIFF.
+            If asTIFF Then
+                Dim DocProp As victor.TiffData
+                victor.tiffinfopagebyindex(sourcefile, DocProp, pagenr - 1)
+                originalbits = DocProp.vbitcount
+            End If
+            bmpfile = sourcefile
         End If
-        originalbits = Image.GetPixelFormatSize(page.PixelFormat)
+        ' libgdiplus reads no resolution from a BMP, so it is taken from the file's header, with
+        ' the bit count.
+        If GetExtension(bmpfile).ToLower = ".bmp" Then
+            Dim prop As victor.BITMAPINFOHEADER
+            victor.bmpinfo(bmpfile, prop)
+            hres = prop.biXPelsPerMeter / 39.366667
+            vres = prop.biYPelsPerMeter / 39.366667
+            originalbits = prop.biBitCount
+        End If
         ' ip is kept at 24 bits so that objects can be drawn on it; savepagesub brings it back
         ' to originalbits.
         Dim newpage As New Bitmap(page.Width, page.Height, Imaging.PixelFormat.Format24bppRgb)

@@ -478,7 +478,7 @@ Partial Public Class Form1
         If victor.vimage2.buffwidth <> 0 Then victor.freeimage(victor.vimage2)
         If victor.vimage3.buffwidth <> 0 Then victor.freeimage(victor.vimage3)
         ' For PDF, the TIFF built in pth is converted into filename, and no copy is made.
-        If (i = 4 Or i = 5) Then
+        If savetype = "TIFFPDF" And (i = 4 Or i = 5 Or ext = ".pdf") Then
             pdfconversion(pth, filename)
             ToolStripStatusLabel1.Text = filename
             Application.DoEvents()

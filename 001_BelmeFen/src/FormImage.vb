@@ -35,7 +35,13 @@ Public Class FormImage
     End Sub
 
     Private Sub ButtonClipboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClipboard.Click
-        Dim picture As Image = Clipboard.GetImage()
+        Dim picture As Image
+        Try
+            picture = Clipboard.GetImage()
+        Catch ex As Exception
+            MessageBox.Show("Cannot read the image on the clipboard. " & ex.Message, "Image", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
         If picture Is Nothing Then
             MessageBox.Show("The clipboard holds no image.", "Image", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
