@@ -37,6 +37,12 @@ Partial Public Class BelmeFenTests
         Dim area As Rectangle = pict(currentpict).Bounds
         Commit()
         Assert.True(DarkUnder(area))
+        ' On a 50 dpi page, two screen pixels show each pixel of the text.
+        resolution = New Size(50, 50)
+        form.openfile(MakeTiff(Color.White))
+        form.ButtonDrawText.PerformClick()
+        text.ButtonOK.PerformClick()
+        Assert.InRange(pict(currentpict).Width / bmp_insert(currentpict).Width, 1.9, 2.2)
     End Sub
 
     <Fact>
@@ -148,9 +154,14 @@ Partial Public Class BelmeFenTests
         form.ButtonDrawRedact.PerformClick()
         Drag(20, 20, 60, 60)
         Drag(80, 80, 120, 120)
+        Drag(140, 20, 180, 60)
+        form.ButtonPointer.PerformClick()
+        ClickAt(100, 100)
+        form.ButtonSendtoBack.PerformClick()
+        ClickAt(160, 40)
         form.ButtonSendtoBack.PerformClick()
         form.createlayerlineup()
-        Assert.Equal("1", CType(Field(form, "layers"), String())(0))
+        Assert.Equal({"2", "1", "0"}, CType(Field(form, "layers"), String()))
         Answering(Sub() form.ButtonClear.PerformClick(), Function(d) Click(d, "Yes"))
         Assert.Null(bmp_insert(0))
         Assert.Null(bmp_insert(1))

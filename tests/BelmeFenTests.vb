@@ -7,6 +7,9 @@ Partial Public Class BelmeFenTests
 
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "belmefen" & Guid.NewGuid().ToString("N"))
     Private form As Form1
+    ' The size and resolution of the pages that MakePage and MakeTiff make.
+    Private pagesize As New Size(400, 300)
+    Private resolution As New Size(200, 200)
 
     Public Sub New()
         Directory.CreateDirectory(folder)
@@ -32,13 +35,13 @@ Partial Public Class BelmeFenTests
         Return form
     End Function
 
-    ''' <summary>A 400 x 300 page at 200 dpi per colour, written as a TIFF with Victor's calls.</summary>
+    ''' <summary>A page per colour, written as a new TIFF with Victor's calls.</summary>
     Private Function MakeTiff(ByVal ParamArray colors() As Color) As String
-        Dim file As String = Path.Combine(folder, "pages.tif")
+        Dim file As String = Path.Combine(folder, "pages" & Directory.GetFiles(folder, "pages*").Length & ".tif")
         For Each c As Color In colors
             Using page As Bitmap = MakePage(c)
                 form.create_vimage(page)
-                victor.tiffsetxyresolution(200, 200, 2)
+                victor.tiffsetxyresolution(resolution.Width, resolution.Height, 2)
                 victor.savetifpage(file, victor.vimage, 81, 0)
             End Using
         Next
@@ -46,8 +49,8 @@ Partial Public Class BelmeFenTests
     End Function
 
     Private Function MakePage(ByVal c As Color) As Bitmap
-        Dim page As New Bitmap(400, 300, Imaging.PixelFormat.Format24bppRgb)
-        page.SetResolution(200, 200)
+        Dim page As New Bitmap(pagesize.Width, pagesize.Height, Imaging.PixelFormat.Format24bppRgb)
+        page.SetResolution(resolution.Width, resolution.Height)
         Using g As Graphics = Graphics.FromImage(page)
             g.Clear(c)
         End Using
@@ -72,6 +75,16 @@ Partial Public Class BelmeFenTests
     Private Sub SaveAs(ByVal item As ToolStripItem, ByVal file As String, ByVal filterindex As Integer)
         Answering(Sub() item.PerformClick(), Function(d) (AnswerFileDialog(d, file, filterindex, "Save") AndAlso False) OrElse (d.Text = "Overwrite File" AndAlso Click(d, "OK")))
     End Sub
+
+    ''' <summary>Saves the document under the monochrome TIFF filter and returns the bit count of
+    ''' the page at this index.</summary>
+    Private Function MonoBits(ByVal index As Integer) As Integer
+        Dim mono As String = Path.Combine(folder, "mono.tif")
+        SaveAs(form.SaveFileToolStripMenuItem, mono, 3)
+        Dim info As victor.TiffData
+        victor.tiffinfopagebyindex(mono, info, index)
+        Return info.vbitcount
+    End Function
 
     <Fact>
     Public Sub StartShowsTheStartPageAsTheDemo()
@@ -101,6 +114,8 @@ Partial Public Class BelmeFenTests
     <Fact>
     Public Sub ABmpOpensAndSavesAtTheResolutionOfItsHeader()
         Start()
+        ' 401 pixels: a 24-bit row of 1203 bytes is padded to 1204.
+        pagesize = New Size(401, 300)
         Dim file As String = Path.Combine(folder, "page.bmp")
         Using page As Bitmap = MakePage(Color.Teal)
             page.SetResolution(72, 72)
@@ -113,6 +128,22 @@ Partial Public Class BelmeFenTests
         Dim x, y, unit As Integer
         victor.tiffgetxyresolutionpagebyindex(tiff, x, y, unit, 0)
         Assert.Equal(72, x)
+        ' The colour page is reduced to 1 bit under the monochrome TIFF filter.
+        Assert.Equal(1, MonoBits(0))
+        Dim gif As String = Path.Combine(folder, "page.gif")
+        SaveAs(form.SaveFileToolStripMenuItem, gif, 6)
+        Using saved As New Bitmap(gif)
+            Assert.True(Same(Color.Teal, saved.GetPixel(200, 150)))
+            Assert.True(Same(Color.Teal, saved.GetPixel(400, 299)))
+        End Using
+        ' A file that cannot be written is said to be so.
+        Dim said As String = ""
+        Answering(Sub() form.SaveFileToolStripMenuItem.PerformClick(),
+                  Function(d)
+                      If MessageText(d) <> "" Then said = MessageText(d) : Return Click(d, "OK")
+                      Return AnswerFileDialog(d, Path.Combine(folder, "missing", "page.png"), 7, "Save") AndAlso False
+                  End Function)
+        Assert.Equal("Cannot save file.", said)
     End Sub
 
     <Fact>
@@ -197,11 +228,7 @@ Partial Public Class BelmeFenTests
             Assert.True(Same(Color.Lime, saved.GetPixel(300, 250)))
             Assert.Equal(200.0!, saved.HorizontalResolution)
         End Using
-        Dim mono As String = Path.Combine(folder, "mono.tif")
-        SaveAs(form.SaveFileToolStripMenuItem, mono, 3)
-        Dim info As victor.TiffData
-        victor.tiffinfopagebyindex(mono, info, 2)
-        Assert.Equal(1, info.vbitcount)
+        Assert.Equal(1, MonoBits(2))
         Dim pdf As String = Path.Combine(folder, "saved.pdf")
         SaveAs(form.SaveToolStripButton, pdf, 4)
         Dim text As String = IO.File.ReadAllText(pdf)
@@ -213,6 +240,7 @@ Partial Public Class BelmeFenTests
     <Fact>
     Public Sub ABlackLineKeepsAOneBitPageOneBitAndARedLineMakesItEightBit()
         Start()
+        pagesize = New Size(401, 300)
         form.openfile(MakeTiff(Color.White))
         Dim mono As String = Path.Combine(folder, "mono.tif")
         SaveAs(form.SaveFileToolStripMenuItem, mono, 3)
@@ -224,6 +252,7 @@ Partial Public Class BelmeFenTests
             Answering(Sub() form.ButtonSelectDrawColor.PerformClick(), Function(d) Click(d, "OK"))
             Drag(20, 50, 150, 50)
             form.ButtonCommit.PerformClick()
+            Assert.True(Same(Color.White, ip.GetPixel(400, 299)))
             Dim saved As String = Path.Combine(folder, c.Name & ".tif")
             SaveAs(form.SaveFileToolStripMenuItem, saved, 2)
             victor.tiffinfopagebyindex(saved, info, 0)
@@ -252,6 +281,7 @@ Partial Public Class BelmeFenTests
     <InlineData(9, "bmp")>
     Public Sub SaveCurrentPageWritesTheImageTypeOfTheFilter(ByVal filterindex As Integer, ByVal ext As String)
         Start()
+        pagesize = New Size(401, 300)
         form.openfile(MakeTiff(Color.Red, Color.Blue))
         form.ToolStripButtonPageNext.PerformClick()
         AddBlackObject()
@@ -259,9 +289,9 @@ Partial Public Class BelmeFenTests
         SaveAs(form.SaveCurrentPageOnlyAsToolStripMenuItem, file, filterindex)
         SaveAs(form.SaveCurrentPageOnlyAsToolStripMenuItem, file, filterindex)
         Using saved As New Bitmap(New MemoryStream(IO.File.ReadAllBytes(file)))
-            Assert.Equal(400, saved.Width)
+            Assert.Equal(401, saved.Width)
             Assert.True(Same(Color.Black, saved.GetPixel(80, 60)))
-            Assert.True(Same(Color.Blue, saved.GetPixel(300, 250)))
+            Assert.True(Same(Color.Blue, saved.GetPixel(400, 299)))
         End Using
     End Sub
 

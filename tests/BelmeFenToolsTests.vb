@@ -178,6 +178,13 @@ Partial Public Class BelmeFenTests
         Assert.Equal(200, ip.Width)
         Assert.Equal(100, ip.Height)
         Assert.True(form.RestoreCurrentPageToolStripMenuItem.Enabled)
+        ' A fax page of 200 x 100 dpi keeps its shape and resolution.
+        resolution = New Size(200, 100)
+        form.openfile(MakeTiff(Color.White))
+        Messages(Sub() form.ButtonCrop.PerformClick())
+        Drag(10, 10, 110, 60)
+        Assert.Equal(New Size(200, 50), ip.Size)
+        Assert.Equal(100, CInt(ip.VerticalResolution))
     End Sub
 
     <Fact>

@@ -49,6 +49,17 @@ Public Class WatcherTests
         Next
     End Sub
 
+    ''' <summary>Starts the watcher with a Global.resx that holds these settings.</summary>
+    Private Sub WatcherWith(ByVal extension1 As String, ByVal drive As String)
+        Dim writer As New Resources.ResXResourceWriter(Path.Combine(folder, "Global.resx"))
+        writer.AddResource("XPSExtension1", extension1)
+        writer.AddResource("XPSExtension2", "True")
+        writer.AddResource("DefaultDrive", drive)
+        writer.Close()
+        Watcher()
+        Threading.Thread.Sleep(5000)
+    End Sub
+
     Private Sub Write(ByVal name As String)
         File.WriteAllText(Path.Combine(drive, name), "xps")
     End Sub
@@ -88,18 +99,30 @@ Public Class WatcherTests
 
     <Fact>
     Public Sub GlobalResxWithTheFirstFlagFalseWatchesOnlyXprintNames()
-        Dim writer As New Resources.ResXResourceWriter(Path.Combine(folder, "Global.resx"))
-        writer.AddResource("XPSExtension1", "False")
-        writer.AddResource("XPSExtension2", "True")
-        writer.AddResource("DefaultDrive", "C")
-        writer.Close()
-        Watcher()
-        Threading.Thread.Sleep(5000)
+        WatcherWith("False", "C")
         Write("other.xps")
         Threading.Thread.Sleep(4000)
         Assert.Empty(XPrints())
         Write("sub/x.xps")
         Assert.True(WaitFor(Function() XPrints().Count > 0, 10))
+    End Sub
+
+    <Fact>
+    Public Sub ADriveThatIsAbsentLeavesDriveCWatched()
+        WatcherWith("True", "Q")
+        Write("sub/a.xps")
+        Assert.True(WaitFor(Function() XPrints().Count > 0, 10))
+    End Sub
+
+    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpClassName As String, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
+
+    <Fact>
+    Public Sub AMissingXPrintIsSaidToBeMissing()
+        File.Delete(Path.Combine(folder, "xprint.exe"))
+        Watcher()
+        Threading.Thread.Sleep(5000)
+        Write("sub/a.xps")
+        Assert.True(WaitFor(Function() FindWindow(Nothing, "xPrint") <> 0, 10))
     End Sub
 
     <Fact>

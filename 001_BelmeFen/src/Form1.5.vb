@@ -387,6 +387,7 @@ Partial Public Class Form1
             If bypassflag = False Then
                 Cursor = Cursors.Default
                 PictureBox1.Cursor = Cursors.Default
+                bmGraphics1.Dispose()
                 Exit Sub
             End If
 
@@ -419,8 +420,8 @@ Partial Public Class Form1
                             freeimage(vimage2)
                         End If
 
-                        ' vimage receives 3 bytes per pixel: a 1000x800 page gives 1000 * 800 * 24
-                        ' / 8 = 2,400,000 bytes.
+                        ' vimage receives 3 bytes per pixel, each row padded to 4 bytes: a
+                        ' 1000x800 page gives 1000 * 800 * 24 / 8 = 2,400,000 bytes.
                         aa = allocimage(vimage, ip.Width, ip.Height, 24)
 
                         ' The page is locked as 24bpp so the copied buffer matches the 24-bit
@@ -428,7 +429,7 @@ Partial Public Class Form1
                         Dim myBitmapData As BitmapData = ip.LockBits(New Rectangle(0, 0, ip.Width, ip.Height), ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
 
                         scan0 = myBitmapData.Scan0
-                        CopyBitmaptoVicImage(vimage.ibuff, scan0, ip.Width * ip.Height * 24 / 8)
+                        CopyBitmaptoVicImage(vimage.ibuff, scan0, myBitmapData.Stride * ip.Height)
 
                         aa = allocimage(vimage2, ip.Width, ip.Height, 8)
 
@@ -528,6 +529,7 @@ Partial Public Class Form1
             bmGraphics1.Dispose()
 
         Catch ex As Exception
+            bmGraphics1.Dispose()
             Cursor = Cursors.Default
             PictureBox1.Cursor = Cursors.Default
             MessageBox.Show("Error saving page. " & ex.Message, "Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -574,12 +576,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ButtonSendtoBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSendtoBack.Click
-        'shift the order array indices below the current picture by one position
+        'shift the layers below the current picture's up by one position
         'and put the current picture at the bottom of the order
 
         If highestpicture > 0 Then
-            For loopx = currentpict - 1 To 0 Step -1
-                wininfo(loopx, 3) = wininfo(loopx + 1, 3)
+            For loopx = highestpicture To 0 Step -1
+                If Val(wininfo(loopx, 3)) < Val(wininfo(currentpict, 3)) Then wininfo(loopx, 3) = Val(wininfo(loopx, 3)) + 1
             Next
             wininfo(currentpict, 3) = 0    'set current picture to be last on list to bottom of order
         End If
@@ -649,7 +651,7 @@ Partial Public Class Form1
             End If
             openpage(pagenumber)
         Catch ex As Exception
-
+            MessageBox.Show("Cannot open the page. " & ex.Message, "Page Number", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -722,6 +724,7 @@ Partial Public Class Form1
             ' If the image list is empty or the icon fails, the catch keeps the current cursor,
             ' and colour-pick mode is still set.
             thiscursor = New Cursor(bmp.GetHicon)
+            bmp.Dispose()
             PictureBox1.Cursor = thiscursor
 
         Catch ex As Exception
@@ -750,9 +753,8 @@ Partial Public Class Form1
         dragstart.X = e.X
         dragstart.Y = e.Y
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            ' e.X and e.Y are relative to PictureBoxMaster, but the menu is placed relative to the
-            ' current picture.
-            ContextMenuStrip2.Show(pict(currentpict), New Point(e.X, e.Y))
+            ' e.X and e.Y are relative to the picture clicked, so the menu is placed relative to it.
+            ContextMenuStrip2.Show(CType(sender, Control), New Point(e.X, e.Y))
 
         End If
     End Sub

@@ -63,8 +63,8 @@ Partial Public Class Form1
             ' layers holds strings converted to an index here. createlayerlineup must fill entries
             ' 0 to highestpicture.
             Dim drawpicture As Integer = layers(i1)
-            If pict(drawpicture).Enabled = True Then
-                If Not pict(drawpicture) Is Nothing Then
+            If Not pict(drawpicture) Is Nothing Then
+                If pict(drawpicture).Enabled = True Then
                     ' Only hidden pictures are painted onto the page; visible ones show as their
                     ' own controls.
                     If pict(drawpicture).Visible = False Then
@@ -90,6 +90,7 @@ Partial Public Class Form1
                             ' The image is stretched to the control's size, matching StretchImage
                             ' on the control itself.
                             G.DrawImage(pict(drawpicture).Image, myRectangle, 0, 0, pict(drawpicture).Image.Width, pict(drawpicture).Image.Height, GraphicsUnit.Pixel, imgAttribute)
+                            imgAttribute.Dispose()
                         Else
                             'Draw solid color
                             G.DrawImage(pict(drawpicture).Image, pict(drawpicture).Bounds)
@@ -127,9 +128,11 @@ Partial Public Class Form1
 
             pict(currentpict).Left = windowleft + PictureBox1.Left : pict(currentpict).Top = windowtop + PictureBox1.Top
 
-            ' The ratio is an Integer, so it is rounded: 300 dpi gives 3, and a 2400-pixel-wide
-            ' image shows 800 wide. 96 dpi gives 1.
-            Dim ratio As Integer = bmp_insert(currentpict).HorizontalResolution / 100
+            ' The ratio is rounded to a whole number: 300 dpi gives 3, and a 2400-pixel-wide
+            ' image shows 800 wide. 96 dpi gives 1. At 50 dpi or less, where that gives 0, the
+            ' exact ratio is used.
+            Dim ratio As Single = CInt(bmp_insert(currentpict).HorizontalResolution / 100)
+            If ratio = 0 Then ratio = bmp_insert(currentpict).HorizontalResolution / 100
 
             pict(currentpict).Width = bmp_insert(currentpict).Width / ratio
             pict(currentpict).Height = bmp_insert(currentpict).Height / ratio

@@ -185,7 +185,9 @@ Partial Public Class Form1
                             yres = prop.biYPelsPerMeter / 39.366667
                             w = prop.biWidth : h = prop.biHeight
                         Catch ex As Exception
-
+                            Me.Cursor = Cursors.Default : PictureBox1.Cursor = Cursors.Default
+                            MessageBox.Show("Cannot save page " & pagenr & ".", "Error***", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            Exit Sub
                         End Try
                     Else
 
@@ -206,6 +208,8 @@ Partial Public Class Form1
                         Else
                             Try
                                 create_vimage(ip)
+                                ' The page's size and depth, which the reduction to 1 bit below reads.
+                                w = ip.Width : h = ip.Height : bitcount = Image.GetPixelFormatSize(ip.PixelFormat)
                                 xres = ip.HorizontalResolution : yres = ip.VerticalResolution
                                 victor.tiffsetxyresolution(xres, yres, 2)
                             Catch ex As Exception
@@ -310,11 +314,11 @@ Partial Public Class Form1
                                         Dim raw As System.Drawing.Imaging.BitmapData = bmphand.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, Drawing.Imaging.PixelFormat.Format24bppRgb)
                                         Dim raw_scan0 As IntPtr = raw.Scan0
 
-                                        ' The byte count is width times height times 3 (for
-                                        ' example, 100 x 50 gives 15000). raw_scan0 points into
-                                        ' the locked bits, so the unlock waits until the GIF has
-                                        ' been written.
-                                        CopyBitmaptoVicImage(victor.vimage.ibuff, raw_scan0, CInt(img.Width * img.Height * 24 / 8))
+                                        ' The byte count is the row length padded to 4 bytes,
+                                        ' as in both buffers, times the height (for example, 101
+                                        ' x 50 gives 15200). raw_scan0 points into the locked
+                                        ' bits, so the unlock waits until the GIF has been written.
+                                        CopyBitmaptoVicImage(victor.vimage.ibuff, raw_scan0, raw.Stride * img.Height)
 
                                         errorcode = victor.allocimage(victor.vimage2, img.Width, img.Height, 8)
                                         errorcode = victor.convertrgbtopal(256, victor.vimage, victor.vimage2)
@@ -337,6 +341,7 @@ Partial Public Class Form1
                                         PictureBox1.Cursor = Cursors.WaitCursor
                                     End Try
                                 Else
+                                    img.Dispose()
                                     img = Bitmap.FromFile(pagefile)
                                     img.Save(pth, Imaging.ImageFormat.Gif)
                                 End If
@@ -352,7 +357,7 @@ Partial Public Class Form1
                                         Dim raw As System.Drawing.Imaging.BitmapData = bmphand.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, Drawing.Imaging.PixelFormat.Format24bppRgb)
                                         Dim raw_scan0 As IntPtr = raw.Scan0
                                         Application.DoEvents()
-                                        CopyBitmaptoVicImage(victor.vimage.ibuff, raw_scan0, CInt(sourceimage.Width * sourceimage.Height * 24 / 8))
+                                        CopyBitmaptoVicImage(victor.vimage.ibuff, raw_scan0, raw.Stride * sourceimage.Height)
 
                                         errorcode = victor.allocimage(victor.vimage2, sourceimage.Width, sourceimage.Height, 8)
                                         errorcode = victor.convertrgbtopal(256, victor.vimage, victor.vimage2)
@@ -372,6 +377,7 @@ Partial Public Class Form1
                                     Try
                                         sourceimage.Save(filename, Imaging.ImageFormat.Gif)
                                     Catch ee As Exception
+                                        MessageBox.Show("Cannot save file.", "Save File", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     End Try
                                     ' This branch wrote to filename rather than pth. The flag
                                     ' keeps the temp-file copy at the end from replacing it. The
@@ -391,7 +397,7 @@ Partial Public Class Form1
                                         sourceimage.Save(filename, Imaging.ImageFormat.Png)
 
                                     Catch ee As Exception
-
+                                        MessageBox.Show("Cannot save file.", "Save File", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     End Try
                                     droped_usedalgorithm = True
                                 End If
@@ -405,7 +411,7 @@ Partial Public Class Form1
                                         Try
                                             sourceimage.Save(filename, Imaging.ImageFormat.Jpeg)
                                         Catch ee As Exception
-
+                                            MessageBox.Show("Cannot save file.", "Save File", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                         End Try
                                         droped_usedalgorithm = True
                                     End If
@@ -418,7 +424,7 @@ Partial Public Class Form1
                                             Try
                                                 sourceimage.Save(filename, Imaging.ImageFormat.Bmp)
                                             Catch ee As Exception
-
+                                                MessageBox.Show("Cannot save file.", "Save File", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                             End Try
                                             droped_usedalgorithm = True
                                         End If
@@ -432,7 +438,7 @@ Partial Public Class Form1
                                             Try
                                                 sourceimage.Save(filename, Imaging.ImageFormat.Tiff)
                                             Catch ee As Exception
-
+                                                MessageBox.Show("Cannot save file.", "Save File", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                             End Try
 
                                             droped_usedalgorithm = True
@@ -503,6 +509,7 @@ Partial Public Class Form1
                     End If
                     Application.DoEvents()
                     System.IO.File.Copy(pth, filename)
+                    System.IO.File.Delete(pth)
                 Catch ee As Exception
                     MessageBox.Show("Error, could not save the file.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
@@ -524,7 +531,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Copies bmp into victor.vimage and frees any previous vimage. 1-bit and 8-bit images keep
     ''' their depth; every other format is locked as 24-bit RGB. Rows are written in reverse order.
-    ''' An exception shows a message and the function then returns 0, the same as on success.
+    ''' Returns 0, or -1 after an exception, which shows a message.
     ''' </summary>
     Function create_vimage(ByVal bmp As Bitmap) As Integer
         Dim bmpdata As System.Drawing.Imaging.BitmapData
@@ -559,9 +566,9 @@ Partial Public Class Form1
                     ' Source row v_y goes to buffer row h - 1 - v_y. For example, with h = 4, row
                     ' 0 lands at 3 * buffwidth.
                     i_y = (h - v_y - 1) * victor.vimage.buffwidth
-                    ' Each 1-bit row copies width / 8 bytes, for example 216 bytes for a width of
-                    ' 1728.
-                    victor.CopyData(v_head + i_y, loc1 + loc2, CInt(w / 8))
+                    ' Each 1-bit row copies width / 8 bytes rounded up, for example 216 bytes for a
+                    ' width of 1728 and 217 for 1729.
+                    victor.CopyData(v_head + i_y, loc1 + loc2, (w + 7) \ 8)
                 Next
 
             Else
@@ -613,6 +620,7 @@ Partial Public Class Form1
             Return 0
         Catch ex As Exception
             MessageBox.Show("Error CreateVimage", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return -1
         End Try
 
     End Function

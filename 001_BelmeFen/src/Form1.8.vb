@@ -39,12 +39,15 @@ Partial Public Class Form1
 
             'Attempt to get it to save the proper DPI
             Dim bmp_save_with_proper_dpi As Bitmap
-            Dim xreso As Integer
-            ' Assigning to Integer rounds half to even, so 200 dpi and 250 dpi both give a factor
-            ' of 2. A 300 by 150 crop at 200 dpi becomes a 600 by 300 bitmap.
-            xreso = ip.HorizontalResolution / 100
-            Dim yreso As Integer
-            yreso = ip.HorizontalResolution / 100
+            Dim xreso As Single
+            ' CInt rounds half to even, so 200 dpi and 250 dpi both give a factor of 2. A 300 by
+            ' 150 crop at 200 dpi becomes a 600 by 300 bitmap. At 50 dpi or less, where that
+            ' gives 0, the exact factor is used.
+            xreso = CInt(ip.HorizontalResolution / 100)
+            If xreso = 0 Then xreso = ip.HorizontalResolution / 100
+            Dim yreso As Single
+            yreso = CInt(ip.VerticalResolution / 100)
+            If yreso = 0 Then yreso = ip.VerticalResolution / 100
             bmp_save_with_proper_dpi = New Bitmap(rect_to_crop_from.Width * xreso, rect_to_crop_from.Height * yreso, Imaging.PixelFormat.Format24bppRgb)
             bmp_save_with_proper_dpi.SetResolution(ip.HorizontalResolution, ip.VerticalResolution)
 
@@ -58,6 +61,7 @@ Partial Public Class Form1
             g_save.DrawImage(bmp_save, rect_to_crop_to, rect_to_crop_from, GraphicsUnit.Pixel)
             Application.DoEvents()
 
+            g_save.Dispose()
             g_save = Graphics.FromImage(bmp_save_with_proper_dpi)
 
             ' Each conversion below sits in its own Try with an empty Catch, so a failed
@@ -182,6 +186,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItemCrop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemCrop.Click
+        If draw = "path" Then completepath2("")
         draw = "crop"
         colorbuttons()
         Dim s As String = "Please outline the area that you wish to crop." & vbCrLf & " If incorrect, you can restore the image via the Edit menu."
@@ -413,6 +418,7 @@ Partial Public Class Form1
                 Dim penw As Single = pen.Width
                 Dim pencover As New Pen(Color.White, linethickness)
                 g_path.DrawLine(pencover, xa, ya, xb, yb)
+                pencover.Dispose()
                 penw = 4
                 ' AdjustableArrowCap sizes are multiples of the pen width, so a pen 3 wide gives a
                 ' head 12 wide and 12 long.
@@ -426,7 +432,9 @@ Partial Public Class Form1
                 pathclosed = True
                 pth2.CloseFigure()
                 If meth = "fillcolor" Or meth = "fillcolorselect" Then
-                    g_path.FillPath(New SolidBrush(fillcolor_path), pth2)
+                    Using fillbrush As New SolidBrush(fillcolor_path)
+                        g_path.FillPath(fillbrush, pth2)
+                    End Using
                 ElseIf meth = "hatchfill" Or meth = "hatchfillselect" Then
                     Dim hfillindex As Integer
                     hfillindex = frmHatchFill.ListBoxHatchPattern.SelectedIndex
@@ -439,11 +447,9 @@ Partial Public Class Form1
                         Case 3 : hatchstyle_path = Drawing2D.HatchStyle.ForwardDiagonal
                         Case 4 : hatchstyle_path = Drawing2D.HatchStyle.BackwardDiagonal
                     End Select
-                    If meth = "hatchfillselect" Then
-                        g_path.FillPath(New Drawing2D.HatchBrush(hatchstyle_path, fillcolor_path, Color.White), pth2)
-                    Else
-                        g_path.FillPath(New Drawing2D.HatchBrush(hatchstyle_path, drawcolor, Color.White), pth2)
-                    End If
+                    Using hatchbrush As New Drawing2D.HatchBrush(hatchstyle_path, If(meth = "hatchfillselect", fillcolor_path, drawcolor), Color.White)
+                        g_path.FillPath(hatchbrush, pth2)
+                    End Using
                     If Not frmHatchFill.CheckBoxHatchDrawBorder.Checked Then
                         ' A pen of width 0 still draws a one-pixel line, so with no border the
                         ' outline is drawn in opaque white rather than left out.
@@ -474,6 +480,7 @@ Partial Public Class Form1
 
             If Not destbmp Is Nothing Then destbmp.Dispose() : destbmp = Nothing
             g_path.Dispose()
+            pen.Dispose()
 
             If meth = "arrow" Then
                 wininfo(currentpict, 4) = "path_arrow"

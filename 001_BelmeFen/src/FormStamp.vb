@@ -123,6 +123,7 @@ Public Class FormStamp
         ' The margins leave room for the corner arcs and pen, drawn from 3*fact to columns +
         ' 6*fact.
         bmp = New System.Drawing.Bitmap(CInt(sf.Width + CSng(17 * fact)), CInt(sf.Height + CSng(14 * fact)), Imaging.PixelFormat.Format32bppArgb)
+        g.Dispose()
         g = System.Drawing.Graphics.FromImage(bmp)
 
         columns = CInt(sf.Width + CSng(6 * fact))
@@ -154,9 +155,11 @@ Public Class FormStamp
         Dim sf2 As New System.Drawing.StringFormat
         sf2.Alignment = Drawing.StringAlignment.Center
 
-        g.DrawString(txt, f, New System.Drawing.SolidBrush(c), CSng(columns / 2), CSng(6 * fact), sf2)
+        Dim brush As New System.Drawing.SolidBrush(c)
+        g.DrawString(txt, f, brush, CSng(columns / 2), CSng(6 * fact), sf2)
 
         g.Dispose()
+        brush.Dispose() : sf2.Dispose() : f.Dispose() : path.Dispose() : p.Dispose()
 
         bmp.MakeTransparent(System.Drawing.Color.White)
         bmp.SetResolution(96 * fact, 96 * fact)

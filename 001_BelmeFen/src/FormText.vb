@@ -113,6 +113,7 @@ Public Class FormText
                 Dim stringsize As SizeF = gfx1_insert.MeasureString(TextBox1.Text, fnt1)
 
                 Dim bmp_insert_temp As Bitmap = New Bitmap(CInt(stringsize.Width + 5), CInt(stringsize.Height + 5), System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+                gfx1_insert.Dispose()
                 gfx1_insert = Graphics.FromImage(bmp_insert_temp)
                 gfx1_insert.Clear(LabelColorBackground.BackColor)
 
@@ -165,6 +166,7 @@ Public Class FormText
                         framerectangle = New Rectangle(2, 2, bmp_insert_temp.Width - 4, bmp_insert_temp.Height - 4)
                     End If
                     gfx1_insert.DrawRectangle(mypen, framerectangle)
+                    mypen.Dispose()
                 End If
 
 
@@ -206,10 +208,11 @@ Public Class FormText
                 End If
 
                 gfx1_insert.Dispose()
+                b1_insert.Dispose() : myStringformat1.Dispose() : fnt1.Dispose()
 
                 ' "bmp1" is used only for the default pair of white background and black text.
                 ' Every other combination gets "bmp8".
-                If LabelColorBackground.BackColor.Equals(System.Drawing.Color.White) And LabelColorText.BackColor.Equals(System.Drawing.Color.Black) Then
+                If LabelColorBackground.BackColor.ToArgb = System.Drawing.Color.White.ToArgb And LabelColorText.BackColor.ToArgb = System.Drawing.Color.Black.ToArgb Then
                     wininfo(currentpict, 4) = "bmp1"
                 Else
                     wininfo(currentpict, 4) = "bmp8"
@@ -229,8 +232,7 @@ Public Class FormText
                 Me.Hide()
 
             Catch ex As Exception
-
-
+                MessageBox.Show("Cannot insert the text. " & ex.Message, "Text", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         End If

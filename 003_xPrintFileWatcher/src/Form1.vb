@@ -56,6 +56,7 @@ Public Class Form1
                                 newproc.StartInfo.Arguments = """_" & filename & """"
                                 newproc.Start()
                                 prochandle = newproc.Handle
+                                newproc.Dispose()
                                 creationtime = Now.Ticks
                                 ' Clearing the name lets the same path be recorded again on its
                                 ' next write.
@@ -66,8 +67,10 @@ Public Class Form1
                     End If
                 End If
             Catch ex As Exception
-                ' Resets to zero so the next event is not held back by the 3-second window.
+                ' Resets to zero so the next event is not held back by the 3-second window. A
+                ' failed start of xPrint goes on to the message below.
                 creationtime = Nothing
+                If TypeOf ex Is System.ComponentModel.Win32Exception Then Throw
             End Try
 
         Catch ex As Exception 'File or directory could not be found
@@ -188,8 +191,9 @@ Public Class Form1
             NotifyIcon1.Visible = True
             Me.BringToFront()
         Catch ex As Exception
-            ' Any settings failure still leaves the whole drive watched for every .xps file.
-            If DefaultDrive1 = "" OrElse DefaultDrive1.Length <> 1 Then DefaultDrive1 = "C"
+            ' Any settings failure still leaves the whole drive watched for every .xps file, on
+            ' drive C when the drive named is absent.
+            If DefaultDrive1 = "" OrElse DefaultDrive1.Length <> 1 OrElse Not IO.Directory.Exists(DefaultDrive1 & ":\") Then DefaultDrive1 = "C"
 
             fws1.Path = DefaultDrive1 & ":\"
             fws1.Filter = "*.xps"
