@@ -43,6 +43,8 @@ Partial Public Class BelmeFenTests
         form.ButtonDrawText.PerformClick()
         text.ButtonOK.PerformClick()
         Assert.InRange(pict(currentpict).Width / bmp_insert(currentpict).Width, 1.9, 2.2)
+        form.RotateObject90DegreesClockwiseToolStripMenuItem.PerformClick()
+        Assert.InRange(pict(currentpict).Height / bmp_insert(currentpict).Height, 1.9, 2.2)
     End Sub
 
     <Fact>

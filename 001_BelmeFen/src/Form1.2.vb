@@ -348,7 +348,7 @@ Partial Public Class Form1
     Sub rotateobject(ByVal angle As Single)
         If currentpict < 0 OrElse bmp_insert(currentpict) Is Nothing Then Exit Sub
         bmp_insert(currentpict) = rotateimage(angle)
-        Dim xreso As Integer = bmp_insert(currentpict).HorizontalResolution / 100
+        Dim xreso As Single = displayratio(bmp_insert(currentpict).HorizontalResolution)
         pict(currentpict).Image = bmp_insert(currentpict)
         pict(currentpict).Width = bmp_insert(currentpict).Width / xreso
         pict(currentpict).Height = bmp_insert(currentpict).Height / xreso

@@ -102,6 +102,17 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Image pixels per screen pixel at this resolution, rounded to a whole number: 300 dpi gives
+    ''' 3, 96 dpi gives 1, and 200 and 250 dpi both give 2. At 50 dpi or less, where that gives 0,
+    ''' the exact ratio.
+    ''' </summary>
+    Function displayratio(ByVal resolution As Single) As Single
+        Dim ratio As Single = CInt(resolution / 100)
+        If ratio = 0 Then ratio = resolution / 100
+        Return ratio
+    End Function
+
     Sub createpicturebox(ByVal windowleft As Integer, ByVal windowtop As Integer)
 
         If previouspict >= 0 Then
@@ -128,11 +139,8 @@ Partial Public Class Form1
 
             pict(currentpict).Left = windowleft + PictureBox1.Left : pict(currentpict).Top = windowtop + PictureBox1.Top
 
-            ' The ratio is rounded to a whole number: 300 dpi gives 3, and a 2400-pixel-wide
-            ' image shows 800 wide. 96 dpi gives 1. At 50 dpi or less, where that gives 0, the
-            ' exact ratio is used.
-            Dim ratio As Single = CInt(bmp_insert(currentpict).HorizontalResolution / 100)
-            If ratio = 0 Then ratio = bmp_insert(currentpict).HorizontalResolution / 100
+            ' A 2400-pixel-wide image at 300 dpi shows 800 wide.
+            Dim ratio As Single = displayratio(bmp_insert(currentpict).HorizontalResolution)
 
             pict(currentpict).Width = bmp_insert(currentpict).Width / ratio
             pict(currentpict).Height = bmp_insert(currentpict).Height / ratio

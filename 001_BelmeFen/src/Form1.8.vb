@@ -40,14 +40,11 @@ Partial Public Class Form1
             'Attempt to get it to save the proper DPI
             Dim bmp_save_with_proper_dpi As Bitmap
             Dim xreso As Single
-            ' CInt rounds half to even, so 200 dpi and 250 dpi both give a factor of 2. A 300 by
-            ' 150 crop at 200 dpi becomes a 600 by 300 bitmap. At 50 dpi or less, where that
-            ' gives 0, the exact factor is used.
-            xreso = CInt(ip.HorizontalResolution / 100)
-            If xreso = 0 Then xreso = ip.HorizontalResolution / 100
+            ' The factor is rounded as the page's objects are shown, so 200 dpi and 250 dpi both
+            ' give 2. A 300 by 150 crop at 200 dpi becomes a 600 by 300 bitmap.
+            xreso = displayratio(ip.HorizontalResolution)
             Dim yreso As Single
-            yreso = CInt(ip.VerticalResolution / 100)
-            If yreso = 0 Then yreso = ip.VerticalResolution / 100
+            yreso = displayratio(ip.VerticalResolution)
             bmp_save_with_proper_dpi = New Bitmap(rect_to_crop_from.Width * xreso, rect_to_crop_from.Height * yreso, Imaging.PixelFormat.Format24bppRgb)
             bmp_save_with_proper_dpi.SetResolution(ip.HorizontalResolution, ip.VerticalResolution)
 
@@ -301,8 +298,8 @@ Partial Public Class Form1
                 lineangle = 360 - lineangle
                 bmp_insert(currentpict) = rotateimage(lineangle)
                 Application.DoEvents()
-                Dim xreso As Integer
-                xreso = bmp_insert(currentpict).HorizontalResolution / 100
+                Dim xreso As Single
+                xreso = displayratio(bmp_insert(currentpict).HorizontalResolution)
                 pict(currentpict).Image = bmp_insert(currentpict)
                 pict(currentpict).Width = bmp_insert(currentpict).Width / xreso
                 pict(currentpict).Height = bmp_insert(currentpict).Height / xreso
@@ -318,8 +315,8 @@ Partial Public Class Form1
             Else
                 bmp_insert(currentpict) = rotateimage(lineangle)
                 Application.DoEvents()
-                Dim xreso As Integer
-                xreso = bmp_insert(currentpict).HorizontalResolution / 100
+                Dim xreso As Single
+                xreso = displayratio(bmp_insert(currentpict).HorizontalResolution)
                 pict(currentpict).Image = bmp_insert(currentpict)
                 pict(currentpict).Width = bmp_insert(currentpict).Width / xreso
                 pict(currentpict).Height = bmp_insert(currentpict).Height / xreso
