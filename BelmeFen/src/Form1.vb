@@ -6,40 +6,19 @@ Imports O2S.Components.PDF4NET.Graphics.Shapes
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' InitializeComponent must run before any control field is used, because those fields stay
-    ''' Nothing until it runs. The field initializers below, such as the helper forms, have already
-    ''' run by the time this body starts.
-    ''' </summary>
     Public Sub New()
         InitializeComponent()
     End Sub
 
-    ''' <summary>
-    ''' When disposing is False the call comes from the finalizer, and managed objects must not be
-    ''' touched then. Only the base class is called in that case.
-    ''' </summary>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
-            ' components stays Nothing when no designer-created item needed a container, so it is
-            ' checked before Dispose is called.
             If components IsNot Nothing Then components.Dispose()
         End If
-        ' The base class is disposed last, after the objects this class owns, so its handle is
-        ' still valid while they are released.
         MyBase.Dispose(disposing)
     End Sub
 
 #Region " Windows Form Designer generated code "
-    ''' <summary>
-    ''' The designer uses this container to own non-visual components. Disposing it releases
-    ''' everything that was added to it.
-    ''' </summary>
     Private components As System.ComponentModel.IContainer
-    ''' <summary>
-    ''' WithEvents is what lets Handles clauses attach to these fields. Assigning a new object to
-    ''' one of them moves its handlers to that object and detaches them from the old one.
-    ''' </summary>
     Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
     Friend WithEvents MainMenu2 As System.Windows.Forms.MainMenu
     Friend WithEvents ButtonRotate As System.Windows.Forms.Button
@@ -51,14 +30,7 @@ Partial Public Class Form1
     Private zoom_factor As Single = 1
     Private resolutionx As Integer = 96
     Private g_path As System.Drawing.Graphics
-    ''' <summary>
-    ''' One As clause covers every name in the list, so both fields are PointF.
-    ''' </summary>
     Private pathpt1, pathpt2 As PointF
-    ''' <summary>
-    ''' Each helper form is created once, when Form1 is constructed, and the same instance is reused
-    ''' every time. Any state it holds carries over between openings unless it is reset.
-    ''' </summary>
     Private frmText As New FormText
     Private frmCurvedText As New Formcurvedtext2
     Private frmWatermark As New FormWatermark
@@ -66,35 +38,17 @@ Partial Public Class Form1
     Private frmImage As New FormImage
     Private frmHatchFill As New FormHatchFill
     Private frmBalloon As New FormBalloon
-    ''' <summary>
-    ''' Unlike the helper forms above, this one has no New, so it is Nothing until code assigns an
-    ''' instance to it.
-    ''' </summary>
     Private frmPasswordEnter As FormPasswordEnter
     Private frmTransparency As New FormTransparency
-    ''' <summary>
-    ''' Color is a structure, so these fields start as Color.Empty. linethickness starts at 0 until
-    ''' code sets it.
-    ''' </summary>
     Private fillcolor As Color
     Private highlightcolor As Color
     Private drawcolor As Color
     Private linethickness As Single
-    ''' <summary>
-    ''' All three names share the Point type and start at (0, 0).
-    ''' </summary>
     Private pt_start, pt_end, point2screen As Point
     Private pathclosed As Boolean
-    ''' <summary>
-    ''' Both fields are String and start as Nothing, not as an empty string.
-    ''' </summary>
     Private applicationname, licensecode As String
     Private demoversion As Boolean
     Private maxpanelsize As Size
-    ''' <summary>
-    ''' The array has no bounds yet, so it is Nothing until a ReDim or an assignment gives it
-    ''' elements.
-    ''' </summary>
     Private layers() As String
     Private sourceimage As Bitmap
     Private nrpagessource As Int32
@@ -111,11 +65,6 @@ Partial Public Class Form1
     'Textselect
     Private dragstart As Point
     Private dragrectangle As Rectangle
-    ''' <summary>
-    ''' In Visual Basic, 999 is the upper bound, not the length. Each of these arrays therefore
-    ''' holds 1000 slots, indexed 0 through 999, and index 1000 throws IndexOutOfRangeException.
-    ''' Object-type slots start as Nothing, Boolean slots as False, and Point slots as (0, 0).
-    ''' </summary>
     Private SPath(999) As GraphicsPath
     Private SPen(999) As Pen
     Private SBrush(999) As SolidBrush
@@ -125,24 +74,13 @@ Partial Public Class Form1
     Private SPathOffset(999) As Point
     Private SHatch(999) As Boolean
     Private TIFFJPEGcompression(999) As Boolean
-    ''' <summary>
-    ''' This is the only String field given a starting value. It begins as an empty string, while
-    ''' the other String fields begin as Nothing.
-    ''' </summary>
     Private lastsavedfile As String = ""
-    ''' <summary>
-    ''' These arrays use the same upper bound of 999 as the S-prefixed arrays, giving 1000 slots
-    ''' each.
-    ''' </summary>
     Private O2SPath(999) As PDFPath
     Private O2SPen(999) As PDFPen
     Private O2SBrush(999) As PDFBrush
     Private O2SFillPath(999) As Boolean
     Private O2SClosePath(999) As Boolean
     Private O2SPathOffset(999) As Point
-    ''' <summary>
-    ''' The same 1000-slot limit applies here; PointF slots start at (0, 0).
-    ''' </summary>
     Private PathsCollection(999) As GraphicsPath
     Private PointsCollection(999) As PointF
     Private O2SWatermark(999) As String
@@ -153,9 +91,6 @@ Partial Public Class Form1
     Private savedfile As Boolean
     Private cmd As String
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
-    ''' <summary>
-    ''' The starting value is 24, unlike most fields here, which keep their type defaults.
-    ''' </summary>
     Private originalbits As Integer = 24
     Friend WithEvents ButtonDrawLine As System.Windows.Forms.Button
     Friend WithEvents ButtonDrawFreehand As System.Windows.Forms.Button
