@@ -29,17 +29,16 @@ Public Class Form1
             Dim xprintexehandle As Integer
             Dim lpClassName As String = Nothing
 
-            Dim lpWindowName As String = Space(256)
-            lpWindowName = "Obvodor xPrint"
+            Dim lpWindowName As String = "Obvodor xPrint"
             xprintexehandle = FindWindow(lpClassName, lpWindowName)
 
             Dim filename As String = e.FullPath
 
 
             Try
-                ' Ticks are 100 ns, so 30,000,000 is 3 seconds; events within 3 s of the last
-                ' launch are ignored, since one write raises several Changed events.
-                If Math.Abs(Now.Ticks - creationtime) > 30000000 Then
+                ' Events within 3 s of the last launch are ignored, since one write raises
+                ' several Changed events.
+                If Math.Abs(Now.Ticks - creationtime) > 3 * TimeSpan.TicksPerSecond Then
                     Dim fi As New FileInfo(filename)
 
                     If fi.Length > 0 Then
@@ -91,8 +90,7 @@ Public Class Form1
         Me.Top = -1440
         Dim xPrintFileWatcherHandle As Integer
         Dim lpClassName As String = Nothing
-        Dim lpWindowName As String = Space(256)
-        lpWindowName = "xPrint FileWatcher"
+        Dim lpWindowName As String = "xPrint FileWatcher"
         xPrintFileWatcherHandle = FindWindow(lpClassName, lpWindowName)
         If xPrintFileWatcherHandle > 0 Then
             End

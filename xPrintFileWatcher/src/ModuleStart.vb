@@ -5,8 +5,7 @@ Public Sub main()
 
         Dim xPrintFileWatcherHandle As Integer
         Dim lpClassName As String = Nothing
-        Dim lpWindowName As String = Space(256)
-        lpWindowName = "xPrint FileWatcher"
+        Dim lpWindowName As String = "xPrint FileWatcher"
         xPrintFileWatcherHandle = FindWindow(lpClassName, lpWindowName)
         ' Exits at once when a window titled "xPrint FileWatcher" already exists, so only one
         ' watcher runs at a time.
