@@ -16,13 +16,9 @@ Public Class FormStamp
         Me.Left = frmMain.Panel1.Left + 24
         ComboBoxText.Items.Clear()
 
-        Dim strTexts As String
-        strTexts = stamp_defaults
-        Dim splitChars(0) As Char
-        splitChars(0) = CType(";", Char)
         Dim strItems() As String
         Dim index As Integer
-        strItems = strTexts.Split(splitChars)
+        strItems = stamp_defaults.Split(";"c)
         ComboBoxText.Items.Add("[None]")
         For index = 0 To strItems.GetUpperBound(0)
             ComboBoxText.Items.Add(strItems(index))
@@ -61,7 +57,7 @@ Public Class FormStamp
 
         Dim fact As Single
         ' Dimensions are scaled to image resolution, e.g. 200 dpi gives fact = 2.
-        fact = CSng(ip.HorizontalResolution / 100)
+        fact = ip.HorizontalResolution / 100
         If currentpict >= 0 Then pict(currentpict).Visible = False
 
         txt = ComboBoxText.Text
@@ -69,17 +65,13 @@ Public Class FormStamp
         ' Only the first date placeholder found is replaced; "[NL]" and "[nl]" are still handled.
         If txt.IndexOf("[") <> -1 Then
             If txt.IndexOf("[D]") <> -1 Then
-                Dim x As String = Format(Now, "Short Date")
-                txt = txt.Replace("[D]", x)
+                txt = txt.Replace("[D]", Format(Now, "Short Date"))
             ElseIf txt.IndexOf("[DD]") <> -1 Then
-                Dim x As String = Format(Now, "dd MMM yyyy")
-                txt = txt.Replace("[DD]", x)
+                txt = txt.Replace("[DD]", Format(Now, "dd MMM yyyy"))
             ElseIf txt.IndexOf("[d]") <> -1 Then
-                Dim x As String = Format(Now, "Short Date")
-                txt = txt.Replace("[d]", x)
+                txt = txt.Replace("[d]", Format(Now, "Short Date"))
             ElseIf txt.IndexOf("[dd]") <> -1 Then
-                Dim x As String = Format(Now, "dd MMM yyyy")
-                txt = txt.Replace("[dd]", x)
+                txt = txt.Replace("[dd]", Format(Now, "dd MMM yyyy"))
             End If
 
             If txt.IndexOf("[NL]") <> -1 Then txt = txt.Replace("[NL]", vbCrLf)
@@ -113,39 +105,39 @@ Public Class FormStamp
 
         If CheckBoxBlack.Checked Then c = System.Drawing.Color.Black
 
-        p = New System.Drawing.Pen(c, CSng(fact * k / 5))
+        p = New System.Drawing.Pen(c, fact * k / 5)
 
         Dim f As System.Drawing.Font
-        f = New System.Drawing.Font("Impact", CSng(k) * fact)
+        f = New System.Drawing.Font("Impact", k * fact)
         Dim sf As System.Drawing.SizeF
         sf = g.MeasureString(txt, f)
 
         ' The margins leave room for the corner arcs and pen, drawn from 3*fact to columns +
         ' 6*fact.
-        bmp = New System.Drawing.Bitmap(CInt(sf.Width + CSng(17 * fact)), CInt(sf.Height + CSng(14 * fact)), Imaging.PixelFormat.Format32bppArgb)
+        bmp = New System.Drawing.Bitmap(CInt(sf.Width + 17 * fact), CInt(sf.Height + 14 * fact), Imaging.PixelFormat.Format32bppArgb)
         g.Dispose()
         g = System.Drawing.Graphics.FromImage(bmp)
 
-        columns = CInt(sf.Width + CSng(6 * fact))
-        rows = CInt(sf.Height + CSng(3 * fact))
+        columns = CInt(sf.Width + 6 * fact)
+        rows = CInt(sf.Height + 3 * fact)
 
         ' The white background becomes transparent after drawing.
         g.Clear(System.Drawing.Color.White)
 
-        rc.Width = CInt(CSng(6 * fact))
-        rc.Height = CInt(CSng(6 * fact))
-        rc.X = CInt(CSng(3 * fact))
-        rc.Y = CInt(CSng(3 * fact))
+        rc.Width = CInt(6 * fact)
+        rc.Height = CInt(6 * fact)
+        rc.X = CInt(3 * fact)
+        rc.Y = CInt(3 * fact)
         ' Corner arcs go clockwise from top-left, and CloseAllFigures joins them into a rounded
         ' rectangle.
         path.AddArc(rc, 180, 90)
         rc.X = columns
-        rc.Y = CInt(CSng(3 * fact))
+        rc.Y = CInt(3 * fact)
         path.AddArc(rc, 270, 90)
         rc.X = columns
         rc.Y = rows
         path.AddArc(rc, 0, 90)
-        rc.X = CInt(CSng(3 * fact))
+        rc.X = CInt(3 * fact)
         rc.Y = rows
         path.AddArc(rc, 90, 90)
         path.CloseAllFigures()
@@ -156,7 +148,7 @@ Public Class FormStamp
         sf2.Alignment = Drawing.StringAlignment.Center
 
         Dim brush As New System.Drawing.SolidBrush(c)
-        g.DrawString(txt, f, brush, CSng(columns / 2), CSng(6 * fact), sf2)
+        g.DrawString(txt, f, brush, CSng(columns / 2), 6 * fact, sf2)
 
         g.Dispose()
         brush.Dispose() : sf2.Dispose() : f.Dispose() : path.Dispose() : p.Dispose()
