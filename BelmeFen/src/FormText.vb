@@ -15,7 +15,7 @@ Public Class FormText
 
 #End Region
 
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormText_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Text = "Insert Text"
         Me.Width = 531
@@ -52,10 +52,8 @@ Public Class FormText
         End If
 
         ' Only the size is restored, so the font name and style reset to the defaults on load.
-        Dim fnt1 As Font = New Font("Microsoft Sans Serif", textinsertsize)
-
-        TextBox1.Font = fnt1
-        LabelFont.Text = TextBox1.Font.Name.ToString & "  " & TextBox1.Font.Size.ToString & "  " & TextBox1.Font.Style.ToString
+        TextBox1.Font = New Font("Microsoft Sans Serif", textinsertsize)
+        LabelFont.Text = TextBox1.Font.Name & "  " & TextBox1.Font.Size.ToString & "  " & TextBox1.Font.Style.ToString
         Me.TopMost = True
 
     End Sub
@@ -79,7 +77,7 @@ Public Class FormText
         FontDialog1.Font = TextBox1.Font
         If Me.FontDialog1.ShowDialog = DialogResult.OK Then
             TextBox1.Font = FontDialog1.Font
-            LabelFont.Text = TextBox1.Font.Name.ToString & "  " & TextBox1.Font.Size.ToString & "  " & TextBox1.Font.Style.ToString
+            LabelFont.Text = TextBox1.Font.Name & "  " & TextBox1.Font.Size.ToString & "  " & TextBox1.Font.Style.ToString
             textinsertsize = FontDialog1.Font.Size
         End If
     End Sub
@@ -121,13 +119,11 @@ Public Class FormText
 
                 Dim myStringformat1 As New StringFormat
 
-                Dim i_halignment As Integer = ComboBoxAlignment.SelectedIndex
-
                 ' Antialiasing blends the glyph edges with the background color. This is why a
                 ' faint fringe survives the white-to-transparent step.
                 gfx1_insert.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
 
-                Select Case i_halignment
+                Select Case ComboBoxAlignment.SelectedIndex
 
                     Case 0
 
@@ -243,21 +239,19 @@ Public Class FormText
         Dim selstart, selend As Integer
         selstart = TextBox1.SelectionStart
         selend = TextBox1.SelectionStart + TextBox1.SelectionLength
-        Dim teststring, teststring2 As String
+        Dim textbefore, textafter As String
         ' The text is split around the selection so the chosen character replaces any selected
         ' text. If nothing is picked, the text is left as it was.
-        teststring = TextBox1.Text.Substring(0, selstart)
-        teststring2 = TextBox1.Text.Substring(selend)
+        textbefore = TextBox1.Text.Substring(0, selstart)
+        textafter = TextBox1.Text.Substring(selend)
 
         frmSpecialChars.ShowDialog()
-        Dim i As Integer
-        i = frmSpecialChars.ListBoxChars.SelectedIndex
-        If Not i = -1 Then TextBox1.Text = teststring & frmSpecialChars.ListBoxChars.SelectedItem & teststring2
+        If Not frmSpecialChars.ListBoxChars.SelectedIndex = -1 Then TextBox1.Text = textbefore & frmSpecialChars.ListBoxChars.SelectedItem & textafter
 
         Me.BringToFront()
     End Sub
 
-    Private Sub Form2_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub FormText_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         TextBox1.Focus()
     End Sub
 
@@ -335,15 +329,15 @@ Public Class FormText
             selstart = TextBox1.SelectionStart
             selend = TextBox1.SelectionStart + TextBox1.SelectionLength
 
-            Dim teststring, teststring2 As String
-            teststring = TextBox1.Text.Substring(0, selstart)
-            teststring2 = TextBox1.Text.Substring(selend)
+            Dim textbefore, textafter As String
+            textbefore = TextBox1.Text.Substring(0, selstart)
+            textafter = TextBox1.Text.Substring(selend)
 
             ' Spaces are added only when replacing a selection, so the date does not run into the
             ' neighbouring words.
             If TextBox1.SelectionLength > 0 Then datestring = " " & datestring & " "
 
-            TextBox1.Text = teststring & datestring & teststring2
+            TextBox1.Text = textbefore & datestring & textafter
 
             Me.BringToFront()
 
@@ -361,13 +355,13 @@ Public Class FormText
             selstart = TextBox1.SelectionStart
             selend = TextBox1.SelectionStart + TextBox1.SelectionLength
 
-            Dim teststring, teststring2 As String
-            teststring = TextBox1.Text.Substring(0, selstart)
-            teststring2 = TextBox1.Text.Substring(selend)
+            Dim textbefore, textafter As String
+            textbefore = TextBox1.Text.Substring(0, selstart)
+            textafter = TextBox1.Text.Substring(selend)
 
             If TextBox1.SelectionLength > 0 Then datestring = " " & datestring & " "
 
-            TextBox1.Text = teststring & datestring & teststring2
+            TextBox1.Text = textbefore & datestring & textafter
             Me.BringToFront()
 
         Catch ex As Exception
