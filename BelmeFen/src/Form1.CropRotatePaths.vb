@@ -63,21 +63,17 @@ Partial Public Class Form1
 
             ' Each conversion below sits in its own Try with an empty Catch, so a failed
             ' conversion still saves the bitmap as it stands.
-            Dim originalbits2 As Integer = originalbits
-            Dim resetbitmap As Boolean = False
             Try
                 Application.DoEvents()
-                Dim fmt_for_save As System.Drawing.Imaging.ImageFormat = Drawing.Imaging.ImageFormat.Bmp
-
                 Try
-                    If originalbits2 = 1 Then
+                    If originalbits = 1 Then
                         ' The 1-bit reduction yields a new bitmap, so the page resolution is
                         ' applied again after it.
                         Dim xreso2 As Integer = CInt(ip.HorizontalResolution)
                         Dim yreso2 As Integer = CInt(ip.VerticalResolution)
                         bmp_save_with_proper_dpi = reducecolor(bmp_save_with_proper_dpi, 1)
                         bmp_save_with_proper_dpi.SetResolution(xreso2, yreso2)
-                    ElseIf originalbits2 = 8 Then
+                    ElseIf originalbits = 8 Then
                         ' Saving as GIF and reloading reduces the page to an 8-bit palette. The
                         ' stream must stay open for the new Bitmap's lifetime, because GDI+ may
                         ' read from it later.
@@ -89,7 +85,7 @@ Partial Public Class Form1
                         bmp_save_with_proper_dpi = Nothing
                         bmp_save_with_proper_dpi = New Bitmap(mstream)
                         bmp_save_with_proper_dpi.SetResolution(xreso2, yreso2)
-                    ElseIf originalbits2 = 32 Then
+                    ElseIf originalbits = 32 Then
                         ' Drawing onto a white 24-bit bitmap flattens the alpha channel, so
                         ' transparent pixels come out white in the BMP.
                         Dim bmp_temp_savebmp As New Bitmap(bmp_save_with_proper_dpi)
@@ -412,11 +408,10 @@ Partial Public Class Form1
                 xb = pth2.PathPoints(numpoints - 0).X
                 yb = pth2.PathPoints(numpoints - 0).Y
                 pen.EndCap = Drawing2D.LineCap.Custom
-                Dim penw As Single = pen.Width
                 Dim pencover As New Pen(Color.White, linethickness)
                 g_path.DrawLine(pencover, xa, ya, xb, yb)
                 pencover.Dispose()
-                penw = 4
+                Dim penw As Single = 4
                 ' AdjustableArrowCap sizes are multiples of the pen width, so a pen 3 wide gives a
                 ' head 12 wide and 12 long.
                 Dim acap As New Drawing2D.AdjustableArrowCap(penw * 1.0, penw)

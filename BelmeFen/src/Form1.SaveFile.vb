@@ -15,7 +15,7 @@ Partial Public Class Form1
         Dim compressiontype, ly, xres, yres As Integer
         Dim DocProp As victor.TiffData
         Dim prop As victor.BITMAPINFOHEADER
-        Dim oktosave, droped_usedalgorithm As Boolean
+        Dim oktosave, savedtofilename As Boolean
         If (currentpict >= 0) Then
             If pict(currentpict).Visible = True Then
                 PictureBox1.Refresh() : pict(currentpict).Visible = False
@@ -33,7 +33,7 @@ Partial Public Class Form1
             End If
         End If
 
-        droped_usedalgorithm = False
+        savedtofilename = False
         '-------------------------------------------------
         If frompage = topage Then
             filter = "All Files (*.*)|*.*|TIFF File (Color/Mono) (*.tif)|*.tif|TIFF File (Monochrome) (*.tif)|*.tif|PDF File (Color/Mono)(*.pdf)|*.pdf|PDF File (Monochrome)(*.pdf)|*.pdf| GIF FILE (*.gif)|*.gif|PNG File (*.png)|*.png|JPEG File (*.jpg)|*.jpg|Bitmap File (*.bmp)|*.bmp"
@@ -51,10 +51,9 @@ Partial Public Class Form1
         If SaveFileDialog1.FilterIndex = 4 Or SaveFileDialog1.FilterIndex = 5 Then
             SaveFileDialog1.FileName = ""
         Else
-            ext = System.IO.Path.GetFileName(sourcefile)
             ' A source name starting with "tmp" is treated as a scratch file and is not offered as
             ' the default name.
-            If ext.StartsWith("tmp") = True Then
+            If System.IO.Path.GetFileName(sourcefile).StartsWith("tmp") = True Then
                 SaveFileDialog1.FileName = ""
             Else
                 If nrpagessource = 1 Then
@@ -309,16 +308,14 @@ Partial Public Class Form1
                                         If victor.vimage.buffwidth <> 0 Then victor.freeimage(victor.vimage)
                                         If victor.vimage2.buffwidth <> 0 Then victor.freeimage(victor.vimage2)
                                         errorcode = victor.allocimage(victor.vimage, img.Width, img.Height, 24)
-                                        Dim bmphand As Bitmap = img
                                         Dim rect = New System.Drawing.Rectangle(0, 0, img.Width, img.Height)
-                                        Dim raw As System.Drawing.Imaging.BitmapData = bmphand.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, Drawing.Imaging.PixelFormat.Format24bppRgb)
-                                        Dim raw_scan0 As IntPtr = raw.Scan0
+                                        Dim raw As System.Drawing.Imaging.BitmapData = img.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, Drawing.Imaging.PixelFormat.Format24bppRgb)
 
                                         ' The byte count is the row length padded to 4 bytes,
                                         ' as in both buffers, times the height (for example, 101
-                                        ' x 50 gives 15200). raw_scan0 points into the locked
+                                        ' x 50 gives 15200). raw.Scan0 points into the locked
                                         ' bits, so the unlock waits until the GIF has been written.
-                                        CopyBitmaptoVicImage(victor.vimage.ibuff, raw_scan0, raw.Stride * img.Height)
+                                        CopyBitmaptoVicImage(victor.vimage.ibuff, raw.Scan0, raw.Stride * img.Height)
 
                                         errorcode = victor.allocimage(victor.vimage2, img.Width, img.Height, 8)
                                         errorcode = victor.convertrgbtopal(256, victor.vimage, victor.vimage2)
@@ -352,12 +349,10 @@ Partial Public Class Form1
                                         If victor.vimage.buffwidth <> 0 Then victor.freeimage(victor.vimage)
                                         If victor.vimage2.buffwidth <> 0 Then victor.freeimage(victor.vimage2)
                                         errorcode = victor.allocimage(victor.vimage, sourceimage.Width, sourceimage.Height, 24)
-                                        Dim bmphand As Bitmap = sourceimage
                                         Dim rect = New System.Drawing.Rectangle(0, 0, sourceimage.Width, sourceimage.Height)
-                                        Dim raw As System.Drawing.Imaging.BitmapData = bmphand.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, Drawing.Imaging.PixelFormat.Format24bppRgb)
-                                        Dim raw_scan0 As IntPtr = raw.Scan0
+                                        Dim raw As System.Drawing.Imaging.BitmapData = sourceimage.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, Drawing.Imaging.PixelFormat.Format24bppRgb)
                                         Application.DoEvents()
-                                        CopyBitmaptoVicImage(victor.vimage.ibuff, raw_scan0, raw.Stride * sourceimage.Height)
+                                        CopyBitmaptoVicImage(victor.vimage.ibuff, raw.Scan0, raw.Stride * sourceimage.Height)
 
                                         errorcode = victor.allocimage(victor.vimage2, sourceimage.Width, sourceimage.Height, 8)
                                         errorcode = victor.convertrgbtopal(256, victor.vimage, victor.vimage2)
@@ -383,7 +378,7 @@ Partial Public Class Form1
                                     ' keeps the temp-file copy at the end from replacing it. The
                                     ' PNG, JPEG, BMP and TIFF fallbacks below follow the same
                                     ' rule.
-                                    droped_usedalgorithm = True
+                                    savedtofilename = True
 
                                 End If
                             End If
@@ -399,7 +394,7 @@ Partial Public Class Form1
                                     Catch ee As Exception
                                         MessageBox.Show("Cannot save file.", "Save File", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     End Try
-                                    droped_usedalgorithm = True
+                                    savedtofilename = True
                                 End If
 
                             Else
@@ -413,7 +408,7 @@ Partial Public Class Form1
                                         Catch ee As Exception
                                             MessageBox.Show("Cannot save file.", "Save File", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                         End Try
-                                        droped_usedalgorithm = True
+                                        savedtofilename = True
                                     End If
                                 Else
                                     If i = 9 Or ext = ".bmp" Then
@@ -426,7 +421,7 @@ Partial Public Class Form1
                                             Catch ee As Exception
                                                 MessageBox.Show("Cannot save file.", "Save File", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                             End Try
-                                            droped_usedalgorithm = True
+                                            savedtofilename = True
                                         End If
                                     Else
                                         ' This is reached under filter 1 with an extension the
@@ -441,7 +436,7 @@ Partial Public Class Form1
                                                 MessageBox.Show("Cannot save file.", "Save File", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                             End Try
 
-                                            droped_usedalgorithm = True
+                                            savedtofilename = True
                                         End If
                                     End If
                                 End If
@@ -492,7 +487,7 @@ Partial Public Class Form1
         Else
             ' When the flag is set, the page was already written straight to filename, so copying
             ' the temp file over it is skipped.
-            If droped_usedalgorithm = False Then
+            If savedtofilename = False Then
                 Try
                     If System.IO.File.Exists(filename) Then
                         Try
@@ -537,7 +532,6 @@ Partial Public Class Form1
         Dim bmpdata As System.Drawing.Imaging.BitmapData
         Dim v_y, w, h, v_stride, errorcode As Integer
         Dim i_y, loc1, loc2, v_head As Long
-        Dim rawptr_head As IntPtr
         Dim bmp_rect As System.Drawing.Rectangle
 
         w = bmp.Width : h = bmp.Height
@@ -548,8 +542,7 @@ Partial Public Class Form1
                 ' Lock the bitmap's bits.  
                 bmpdata = bmp.LockBits(bmp_rect, System.Drawing.Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format1bppIndexed)
                 ' Get the address of the first line.
-                rawptr_head = bmpdata.Scan0
-                loc1 = rawptr_head.ToInt64()
+                loc1 = bmpdata.Scan0.ToInt64()
                 ' Allocate the vimage
                 victor.freeimage(victor.vimage)
                 errorcode = victor.allocimage(victor.vimage, w, h, 1)
@@ -577,8 +570,7 @@ Partial Public Class Form1
                     ' Lock the bitmap's bits.  
                     bmpdata = bmp.LockBits(bmp_rect, System.Drawing.Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format8bppIndexed)
                     ' Get the address of the first line.
-                    rawptr_head = bmpdata.Scan0
-                    loc1 = rawptr_head.ToInt64()
+                    loc1 = bmpdata.Scan0.ToInt64()
                     ' Allocate the vimage
                     victor.freeimage(victor.vimage)
                     errorcode = victor.allocimage(victor.vimage, w, h, 8)
@@ -598,8 +590,7 @@ Partial Public Class Form1
                     ' Lock the bitmap's bits.  
                     bmpdata = bmp.LockBits(bmp_rect, System.Drawing.Imaging.ImageLockMode.ReadOnly, Drawing.Imaging.PixelFormat.Format24bppRgb)
                     ' Get the address of the first line.
-                    rawptr_head = bmpdata.Scan0
-                    loc1 = rawptr_head.ToInt64()
+                    loc1 = bmpdata.Scan0.ToInt64()
                     ' Allocate the vimage
                     victor.freeimage(victor.vimage)
                     errorcode = victor.allocimage(victor.vimage, w, h, 24)

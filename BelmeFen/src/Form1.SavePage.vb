@@ -16,11 +16,10 @@ Partial Public Class Form1
         ' The start page is never written back.
         If sourcefile = "Startpage" Then MessageBox.Show("Changes to the Starter Page cannot be saved.", "Save", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
         Dim bmGraphics1 As Graphics = Graphics.FromImage(ip)
-        Dim bypassflag As Boolean
+        Dim merged As Boolean
         Dim layer As Integer
         Dim x, y As Integer
-        Dim hresipfactor, vresipfactor, hresinsertfactor As Single
-        Dim strmask As String
+        Dim hresipfactor, vresipfactor As Single
 
         'using 16 bit for all highlights does not work unless stretchbit is set to red 
         'in all images combined modes
@@ -30,22 +29,15 @@ Partial Public Class Form1
         ' never lower it. A 1-bit page stays 1-bit only if every layer is black or white.
         imagebit = originalbits 'make sure to save in at least same bit format as original
 
-        bypassflag = False
+        merged = False
 
         Dim bmp1 As Bitmap  'the image for partially transparent or opaque layers such as speedlayers for copy selection
-        Dim gr1 As Graphics
 
 
         Dim d As Single
-        Dim saveformat As ImageFormat
 
-        Dim rectbmp As Rectangle
         Dim rectbmp1, rectbmp2 As Rectangle
-        Dim highestlayer As Integer
-
-        Dim arrowstroke As Point
-
-        Dim bmpfill As Bitmap
+        Dim layerpict As Integer
 
         Dim linecapz As AdjustableArrowCap
         Dim Ax, Ay, Ex1, Ey As Single
@@ -59,24 +51,18 @@ Partial Public Class Form1
 
         Dim ColorMatrixElements()() As Single
 
-        Dim curvenp As Integer
         Dim tension As Single
-        Dim oneline(1) As PointF
         Dim xx As Integer
         Dim param1() As PointF
         Dim matchtransform As Single
 
 
         Dim stopx As Integer
-        Dim bmpdata As BitmapData
-        Dim scan0 As IntPtr
 
         Try
 
             Cursor = Cursors.WaitCursor
             PictureBox1.Cursor = Cursors.WaitCursor
-
-            Dim savehorres, saveverres As Integer
 
             'Combine current page with all updated images on overlay area
 
@@ -88,7 +74,7 @@ Partial Public Class Form1
             For layer = 0 To highestpicture
 
                 '=0 is picture; first bitmap; others are positive
-                highestlayer = CInt(layers(layer))
+                layerpict = CInt(layers(layer))
 
 
                 ' Factor from window units to page-image pixels, used on both axes. A 300 dpi page
@@ -97,34 +83,24 @@ Partial Public Class Form1
                 hresipfactor = 1.0! * (ip.HorizontalResolution) / 100.0! / scaling  'get scaling factor between draw res = window size (eg 150 dpi = 150 %) and original resolution of image on screen
                 vresipfactor = 1.0! * (ip.VerticalResolution) / 100.0! / scaling
 
-                strmask = Val(wininfo(highestlayer, 4))
-
-                d = Val(wininfo(highestlayer, 2))
+                d = Val(wininfo(layerpict, 2))
 
 
-                'Any insert image present? Then window is not resized for maintained resolution 
-                'therefore render without retaining factor between screen and insert image
-                If Not (bmp_insert(highestlayer) Is Nothing) Then
-                    hresinsertfactor = (bmp_insert(highestlayer).HorizontalResolution) / 100.0!        'get scaling factor between insert image and window
-                Else
-                    hresinsertfactor = 1.0
-                End If
-
-                x = pict(highestlayer).Left * hresipfactor 'get top left position of insert on window
-                y = pict(highestlayer).Top * vresipfactor
+                x = pict(layerpict).Left * hresipfactor 'get top left position of insert on window
+                y = pict(layerpict).Top * vresipfactor
                 Application.DoEvents()
 
-                If wininfo(highestlayer, 4) = "highlight" Then
+                If wininfo(layerpict, 4) = "highlight" Then
 
                     Dim gr1a As Graphics
 
                     ' The cut-out size is the picture size converted to page pixels.
-                    bmp1 = New Bitmap((pict(highestlayer).Width * hresipfactor), (pict(highestlayer).Height * vresipfactor), PixelFormat.Format32bppArgb)
+                    bmp1 = New Bitmap((pict(layerpict).Width * hresipfactor), (pict(layerpict).Height * vresipfactor), PixelFormat.Format32bppArgb)
                     gr1a = Graphics.FromImage(bmp1)
 
                     gr1a.Clear(Color.White)
 
-                    rectbmp2 = New Rectangle(pict(highestlayer).Left * hresipfactor, pict(highestlayer).Top * vresipfactor, bmp1.Width, bmp1.Height)
+                    rectbmp2 = New Rectangle(pict(layerpict).Left * hresipfactor, pict(layerpict).Top * vresipfactor, bmp1.Width, bmp1.Height)
                     rectbmp1 = New Rectangle(0, 0, bmp1.Width, bmp1.Height)
 
                     gr1a.DrawImage(ip, rectbmp1, rectbmp2, GraphicsUnit.Pixel) 'cut out highlight from picture
@@ -139,7 +115,7 @@ Partial Public Class Form1
                     Dim gr11 As Graphics = Graphics.FromImage(bmp11)
 
                     'alpha blending does not work with palette based images
-                    gr11.Clear(SBrush(highestlayer).Color) 'this is opaque color of highlight color
+                    gr11.Clear(SBrush(layerpict).Color) 'this is opaque color of highlight color
                     gr11.DrawImage(bmp1, rectbmp1, rectbmp1, GraphicsUnit.Pixel) ' place bitmap with transparent color at same location
 
                     bmp11.SetResolution(ip.HorizontalResolution, ip.VerticalResolution)
@@ -160,20 +136,20 @@ Partial Public Class Form1
                     ' The highlight colour cannot be kept in a 1-bit image.
                     If imagebit < 8 Then imagebit = 8
 
-                    bypassflag = True
+                    merged = True
 
-                ElseIf wininfo(highestlayer, 4) = "bullet" Then
+                ElseIf wininfo(layerpict, 4) = "bullet" Then
 
                     ' Bullets are drawn in window units and scaled. The 6x6 dot sits 3 units
                     ' inside the picture, and at a factor of 1.5 it covers 9x9 image pixels.
                     bmGraphics1.ScaleTransform(hresipfactor, vresipfactor)
 
-                    If SFillPath(highestlayer) = True Then
-                        bmGraphics1.FillEllipse(SBrush(highestlayer), New Rectangle((pict(highestlayer).Left) + 3, (pict(highestlayer).Top) + 3, 6, 6))
+                    If SFillPath(layerpict) = True Then
+                        bmGraphics1.FillEllipse(SBrush(layerpict), New Rectangle((pict(layerpict).Left) + 3, (pict(layerpict).Top) + 3, 6, 6))
                         ' Both checks are needed: Color.Equals also compares whether the colour is
                         ' named, so an unnamed opaque black fails it while ToArgb still matches.
                         ' Any other bullet colour needs at least 8 bits.
-                        If SBrush(highestlayer).Color.ToArgb = &HFF000000 Or SBrush(highestlayer).Color.Equals(Color.Black) Then
+                        If SBrush(layerpict).Color.ToArgb = Color.Black.ToArgb Or SBrush(layerpict).Color.Equals(Color.Black) Then
                             'helps in indexed mode when saving using 8 bit for combined binary and color mode
                         Else
                             If imagebit < 8 Then imagebit = 8
@@ -181,8 +157,8 @@ Partial Public Class Form1
 
 
                     Else
-                        bmGraphics1.DrawEllipse(SPen(highestlayer), New Rectangle((pict(highestlayer).Left) + 3, (pict(highestlayer).Top) + 3, 6, 6))
-                        If SPen(highestlayer).Color.ToArgb = &HFF000000 Or SPen(highestlayer).Color.Equals(Color.Black) Then
+                        bmGraphics1.DrawEllipse(SPen(layerpict), New Rectangle((pict(layerpict).Left) + 3, (pict(layerpict).Top) + 3, 6, 6))
+                        If SPen(layerpict).Color.ToArgb = Color.Black.ToArgb Or SPen(layerpict).Color.Equals(Color.Black) Then
                         Else
                             If imagebit < 8 Then imagebit = 8
                         End If
@@ -190,15 +166,15 @@ Partial Public Class Form1
 
                     bmGraphics1.ResetTransform()
 
-                    bypassflag = True
+                    merged = True
 
-                ElseIf wininfo(highestlayer, 4) = "path" Or wininfo(highestlayer, 4) = "path_arrow" Then
+                ElseIf wininfo(layerpict, 4) = "path" Or wininfo(layerpict, 4) = "path_arrow" Then
 
                     bmGraphics1.ScaleTransform(hresipfactor, vresipfactor)
                     ' With the default prepend order this translation is applied before the scale.
                     ' The offset is therefore in window units, and it moves the stored path points
                     ' to where the picture now sits.
-                    bmGraphics1.TranslateTransform(pict(highestlayer).Left - SPathOffset(highestlayer).X, pict(highestlayer).Top - SPathOffset(highestlayer).Y)
+                    bmGraphics1.TranslateTransform(pict(layerpict).Left - SPathOffset(layerpict).X, pict(layerpict).Top - SPathOffset(layerpict).Y)
 
                     'make adjustment for setting spen.color transparency
                     If d > 0 Then
@@ -206,11 +182,11 @@ Partial Public Class Form1
                         ' * 2.5 = 150, and d = 100 gives 0. FromArgb replaces the alpha rather
                         ' than scaling it, so a repeated save gives the same value.
                         alpha = ((100 - d) * 2.5)
-                        SPen(highestlayer).Color = Color.FromArgb(alpha, SPen(highestlayer).Color)
+                        SPen(layerpict).Color = Color.FromArgb(alpha, SPen(layerpict).Color)
                     End If
 
 
-                    If wininfo(highestlayer, 4) = "path_arrow" Then
+                    If wininfo(layerpict, 4) = "path_arrow" Then
 
                         'draw the line of arrow excluding the arrow head
                         'slightly different operation for line and arrowhead to get head on line end 
@@ -219,59 +195,57 @@ Partial Public Class Form1
                         ' Points are taken in pairs (0-1, 2-3, ...). AddLine joins each pair to
                         ' the end of the previous line in the same figure, so the gaps between
                         ' pairs are bridged. This body needs at least two path points.
-                        For eee = 0 To PathsCollection(highestlayer).PathPoints.GetUpperBound(0) - 1 Step 2
+                        For eee = 0 To PathsCollection(layerpict).PathPoints.GetUpperBound(0) - 1 Step 2
 
-                            pat.AddLine(PathsCollection(highestlayer).PathPoints(eee), PathsCollection(highestlayer).PathPoints(eee + 1))
+                            pat.AddLine(PathsCollection(layerpict).PathPoints(eee), PathsCollection(layerpict).PathPoints(eee + 1))
 
                         Next eee
-                        bmGraphics1.DrawPath(SPen(highestlayer), pat)
+                        bmGraphics1.DrawPath(SPen(layerpict), pat)
 
                         'draw last segment
-                        stopx = PathsCollection(highestlayer).PathPoints.GetUpperBound(0)
-                        Ax = PathsCollection(highestlayer).PathPoints(stopx - 1).X
-                        Ay = PathsCollection(highestlayer).PathPoints(stopx - 1).Y
-                        Ex1 = PathsCollection(highestlayer).PathPoints(stopx - 0).X
-                        Ey = PathsCollection(highestlayer).PathPoints(stopx - 0).Y
+                        stopx = PathsCollection(layerpict).PathPoints.GetUpperBound(0)
+                        Ax = PathsCollection(layerpict).PathPoints(stopx - 1).X
+                        Ay = PathsCollection(layerpict).PathPoints(stopx - 1).Y
+                        Ex1 = PathsCollection(layerpict).PathPoints(stopx - 0).X
+                        Ey = PathsCollection(layerpict).PathPoints(stopx - 0).Y
 
                         'only set SPen custom end cap here as will affect all remaining path drawing if set inside Sub update_highlight_coordinates()
-                        SPen(highestlayer).EndCap = LineCap.Custom
+                        SPen(layerpict).EndCap = LineCap.Custom
 
-                        svar = SPen(highestlayer).Width
-                        ' The read width is overwritten. AdjustableArrowCap sizes are in multiples
-                        ' of pen width, so the head is 4 widths wide and long and grows with
-                        ' thicker pens.
+                        ' AdjustableArrowCap sizes are in multiples of pen width, so the head is 4
+                        ' widths wide and long and grows with thicker pens.
                         svar = 4.0
 
                         linecapz = New AdjustableArrowCap(svar * 1.0, svar)
-                        SPen(highestlayer).CustomEndCap = linecapz
-                        bmGraphics1.DrawLine(SPen(highestlayer), Ax, Ay, Ex1, Ey) 'arrow head pos changes with line direction
+                        SPen(layerpict).CustomEndCap = linecapz
+                        bmGraphics1.DrawLine(SPen(layerpict), Ax, Ay, Ex1, Ey) 'arrow head pos changes with line direction
 
                     Else
 
-                        bmGraphics1.DrawPath(SPen(highestlayer), PathsCollection(highestlayer))
+                        bmGraphics1.DrawPath(SPen(layerpict), PathsCollection(layerpict))
 
                     End If
 
                     ' A fill needs both the fill flag and a closed path. An open path is only
                     ' stroked.
-                    If SFillPath(highestlayer) = True And SClosePath(highestlayer) = True Then
+                    If SFillPath(layerpict) = True And SClosePath(layerpict) = True Then
 
-                        If SHatch(highestlayer) = True Then
-                            bmGraphics1.FillPath(SBrushHatch(highestlayer), PathsCollection(highestlayer))
+                        If SHatch(layerpict) = True Then
+                            bmGraphics1.FillPath(SBrushHatch(layerpict), PathsCollection(layerpict))
                         Else
 
                             'make adjustment for setting spen.color transparency
                             If d > 0 Then
                                 alpha = ((100 - d) * 2.5)
-                                SBrush(highestlayer).Color = Color.FromArgb(alpha, SBrush(highestlayer).Color)
+                                SBrush(layerpict).Color = Color.FromArgb(alpha, SBrush(layerpict).Color)
                             End If
 
-                            bmGraphics1.FillPath(SBrush(highestlayer), PathsCollection(highestlayer))
+                            bmGraphics1.FillPath(SBrush(layerpict), PathsCollection(layerpict))
                         End If
 
                         ' A black or white fill keeps the current depth. Any other fill colour
                         ' raises it to 8 bits.
-                        If SBrush(highestlayer).Color.ToArgb = &HFF000000 Or SBrush(highestlayer).Color.Equals(Color.Black) Or SBrush(highestlayer).Color.Equals(Color.White) Then
+                        If SBrush(layerpict).Color.ToArgb = Color.Black.ToArgb Or SBrush(layerpict).Color.Equals(Color.Black) Or SBrush(layerpict).Color.Equals(Color.White) Then
                             'note color cannot be an indexed color as would no longer keep partial transparent color
 
                         Else
@@ -281,7 +255,7 @@ Partial Public Class Form1
                     End If
 
                     bmGraphics1.ResetTransform()
-                    If SPen(highestlayer).Color.ToArgb = &HFF000000 Or SPen(highestlayer).Color.Equals(Color.Black) Then
+                    If SPen(layerpict).Color.ToArgb = Color.Black.ToArgb Or SPen(layerpict).Color.Equals(Color.Black) Then
                     Else
                         If imagebit < 8 Then imagebit = 8
                     End If
@@ -293,9 +267,9 @@ Partial Public Class Form1
                         If imagebit < 8 Then imagebit = 8
                     End If
 
-                    bypassflag = True
+                    merged = True
 
-                ElseIf wininfo(highestlayer, 4) = "bmp" Or wininfo(highestlayer, 4) = "bmp1" Or wininfo(highestlayer, 4) = "bmp8" Then
+                ElseIf wininfo(layerpict, 4) = "bmp" Or wininfo(layerpict, 4) = "bmp1" Or wininfo(layerpict, 4) = "bmp8" Then
 
 
                     If d > 0 Then
@@ -316,16 +290,16 @@ Partial Public Class Form1
                         ' Width is divided by scaling, and height is also corrected by the
                         ' vertical/horizontal resolution ratio. With equal resolutions and scaling
                         ' 2, a 600x400 insert is drawn at 300x200.
-                        pResizedImageSRect = New Rectangle(x, y, bmp_insert(highestlayer).Width / scaling, (bmp_insert(highestlayer).Height / (hresipfactor) * vresipfactor) / scaling)
-                        bmGraphics1.DrawImage(bmp_insert(highestlayer), pResizedImageSRect, 0, 0, bmp_insert(highestlayer).Width, bmp_insert(highestlayer).Height, GraphicsUnit.Pixel, imageattr)
+                        pResizedImageSRect = New Rectangle(x, y, bmp_insert(layerpict).Width / scaling, (bmp_insert(layerpict).Height / (hresipfactor) * vresipfactor) / scaling)
+                        bmGraphics1.DrawImage(bmp_insert(layerpict), pResizedImageSRect, 0, 0, bmp_insert(layerpict).Width, bmp_insert(layerpict).Height, GraphicsUnit.Pixel, imageattr)
                     Else
-                        bmGraphics1.DrawImage(bmp_insert(highestlayer), x, y, (bmp_insert(highestlayer).Width) / scaling, ((bmp_insert(highestlayer).Height) / (hresipfactor) * vresipfactor) / scaling)
+                        bmGraphics1.DrawImage(bmp_insert(layerpict), x, y, (bmp_insert(layerpict).Width) / scaling, ((bmp_insert(layerpict).Height) / (hresipfactor) * vresipfactor) / scaling)
                     End If
 
                     'find original bits per pixel
-                    If wininfo(highestlayer, 4) = "bmp1" Then
+                    If wininfo(layerpict, 4) = "bmp1" Then
                         aa = 1
-                    ElseIf wininfo(highestlayer, 4) = "bmp8" Then
+                    ElseIf wininfo(layerpict, 4) = "bmp8" Then
                         aa = 8
                     Else
                         aa = 24
@@ -335,56 +309,55 @@ Partial Public Class Form1
                     ' bits even after an 8-bit one.
                     imagebit = Math.Max(imagebit, aa)
 
-                    bypassflag = True
+                    merged = True
 
 
-                ElseIf wininfo(highestlayer, 4) = "freehand" Or wininfo(highestlayer, 4) = "freehand1" Then
+                ElseIf wininfo(layerpict, 4) = "freehand" Or wininfo(layerpict, 4) = "freehand1" Then
 
                     'cannot find inputspline to output standard beziers and endpoints
                     'to draw manually a curve without joins at all endpoints removes anchor point
                     bmGraphics1.ScaleTransform(hresipfactor, vresipfactor)
-                    bmGraphics1.TranslateTransform(pict(highestlayer).Left - SPathOffset(highestlayer).X, pict(highestlayer).Top - SPathOffset(highestlayer).Y)
+                    bmGraphics1.TranslateTransform(pict(layerpict).Left - SPathOffset(layerpict).X, pict(layerpict).Top - SPathOffset(layerpict).Y)
 
                     tension = 0.5
 
-                    ReDim param1(PathsCollection(highestlayer).PointCount - 1)
+                    ReDim param1(PathsCollection(layerpict).PointCount - 1)
                     ' A VB For variable leaves the loop one past its end value, so xx ends at
                     ' PointCount - 1. That is the last slot of param1, which the next lines fill.
                     ' With a single point the loop is skipped and xx is 0.
-                    For xx = 0 To PathsCollection(highestlayer).PointCount - 2    'connect all line segements except for last one which does not undergo transform
-                        Dim elem(1) As PointF
-                        param1(xx).X = PathsCollection(highestlayer).PathPoints(xx).X
-                        param1(xx).Y = PathsCollection(highestlayer).PathPoints(xx).Y
+                    For xx = 0 To PathsCollection(layerpict).PointCount - 2    'connect all line segements except for last one which does not undergo transform
+                        param1(xx).X = PathsCollection(layerpict).PathPoints(xx).X
+                        param1(xx).Y = PathsCollection(layerpict).PathPoints(xx).Y
 
                     Next
 
                     Application.DoEvents()
                     ' The last point comes from PointsCollection, not from the path.
-                    param1(xx).X = PointsCollection(highestlayer).X  'add last point
-                    param1(xx).Y = PointsCollection(highestlayer).Y
+                    param1(xx).X = PointsCollection(layerpict).X  'add last point
+                    param1(xx).Y = PointsCollection(layerpict).Y
 
                     If d > 0 Then
                         'make adjustment for setting spen.color transparency
                         alpha = ((100 - d) * 2.5)
-                        SPen(highestlayer).Color = Color.FromArgb(alpha, SPen(highestlayer).Color)
+                        SPen(layerpict).Color = Color.FromArgb(alpha, SPen(layerpict).Color)
                     End If
-                    bmGraphics1.DrawCurve(SPen(highestlayer), param1, tension)
+                    bmGraphics1.DrawCurve(SPen(layerpict), param1, tension)
 
                     bmGraphics1.ResetTransform()
 
                     ' Only "freehand" forces 8 bits; "freehand1" keeps the current depth.
-                    If wininfo(highestlayer, 4) = "freehand" Then
+                    If wininfo(layerpict, 4) = "freehand" Then
                         If imagebit < 8 Then imagebit = 8
                     End If
 
-                    bypassflag = True
+                    merged = True
 
                 End If
 
             Next layer
 
             ' If no layer was merged, nothing is written and the page file is left as it was.
-            If bypassflag = False Then
+            If merged = False Then
                 Cursor = Cursors.Default
                 PictureBox1.Cursor = Cursors.Default
                 bmGraphics1.Dispose()
@@ -394,7 +367,6 @@ Partial Public Class Form1
             If demoversion = True Then bmGraphics1.DrawString("BelmeFen DEMO version www.daldanor.example", New Font("Arial", 10), Brushes.Black, 0, 0)
 
             Application.DoEvents()
-            saveformat = ImageFormat.Bmp
 
             Try
 
@@ -428,8 +400,7 @@ Partial Public Class Form1
                         ' layout allocated above.
                         Dim myBitmapData As BitmapData = ip.LockBits(New Rectangle(0, 0, ip.Width, ip.Height), ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
 
-                        scan0 = myBitmapData.Scan0
-                        CopyBitmaptoVicImage(vimage.ibuff, scan0, myBitmapData.Stride * ip.Height)
+                        CopyBitmaptoVicImage(vimage.ibuff, myBitmapData.Scan0, myBitmapData.Stride * ip.Height)
 
                         aa = allocimage(vimage2, ip.Width, ip.Height, 8)
 
@@ -664,7 +635,7 @@ Partial Public Class Form1
     Private Sub ButtonClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClear.Click
         'Clear changes on page
         'delete all pictures and reload the last saved page
-        Dim rx, rxx As Integer
+        Dim rx As Integer
 
         If MessageBox.Show("OK to clear all changes on this page?", "Clear", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
