@@ -173,8 +173,7 @@ Partial Public Class Form1
         If draw = "path" Then completepath2("")
         draw = "crop"
         colorbuttons()
-        Dim s As String = "Please outline the area that you wish to crop." & vbCrLf & " If incorrect, you can restore the image via the File menu."
-        MessageBox.Show(s, "Crop", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show("Please outline the area that you wish to crop." & vbCrLf & " If incorrect, you can restore the image via the File menu.", "Crop", MessageBoxButtons.OK, MessageBoxIcon.Information)
         PictureBox1.Cursor = Cursors.Cross
     End Sub
 
@@ -182,8 +181,7 @@ Partial Public Class Form1
         If draw = "path" Then completepath2("")
         draw = "crop"
         colorbuttons()
-        Dim s As String = "Please outline the area that you wish to crop." & vbCrLf & " If incorrect, you can restore the image via the Edit menu."
-        MessageBox.Show(s, "Crop", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show("Please outline the area that you wish to crop." & vbCrLf & " If incorrect, you can restore the image via the Edit menu.", "Crop", MessageBoxButtons.OK, MessageBoxIcon.Information)
         PictureBox1.Cursor = Cursors.Cross
     End Sub
 
@@ -203,8 +201,7 @@ Partial Public Class Form1
         colorbuttons()
         PictureBox1.Cursor = Cursors.Cross
         Dim f As New FormDisappearing
-        Dim s As String = "With your mouse, draw a line at the angle of the desired rotation."
-        f.Label1.Text = s
+        f.Label1.Text = "With your mouse, draw a line at the angle of the desired rotation."
         f.Top = Me.Top + 150
         f.Left = Me.Left + 200
         f.TimeInterval = 50
@@ -411,10 +408,9 @@ Partial Public Class Form1
                 Dim pencover As New Pen(Color.White, linethickness)
                 g_path.DrawLine(pencover, xa, ya, xb, yb)
                 pencover.Dispose()
-                Dim penw As Single = 4
                 ' AdjustableArrowCap sizes are multiples of the pen width, so a pen 3 wide gives a
                 ' head 12 wide and 12 long.
-                Dim acap As New Drawing2D.AdjustableArrowCap(penw * 1.0, penw)
+                Dim acap As New Drawing2D.AdjustableArrowCap(4, 4)
                 pen.CustomEndCap = acap
                 g_path.DrawLine(pen, xa, ya, xb, yb)
             End If
@@ -428,11 +424,9 @@ Partial Public Class Form1
                         g_path.FillPath(fillbrush, pth2)
                     End Using
                 ElseIf meth = "hatchfill" Or meth = "hatchfillselect" Then
-                    Dim hfillindex As Integer
-                    hfillindex = frmHatchFill.ListBoxHatchPattern.SelectedIndex
                     ' Any other index, including -1 when nothing is selected, leaves
                     ' hatchstyle_path at its default, HatchStyle.Horizontal.
-                    Select Case hfillindex
+                    Select Case frmHatchFill.ListBoxHatchPattern.SelectedIndex
                         Case 0 : hatchstyle_path = Drawing2D.HatchStyle.Cross
                         Case 1 : hatchstyle_path = Drawing2D.HatchStyle.LightHorizontal
                         Case 2 : hatchstyle_path = Drawing2D.HatchStyle.LightVertical
@@ -466,7 +460,7 @@ Partial Public Class Form1
             ' A copy is stored because destbmp is disposed just below.
             bmp_insert(currentpict) = destbmp.Clone
             ' 192 dpi pairs with conversion = 2: the overlay holds twice the pixels of the path.
-            ' rotateperline sizes its box by CInt(192 / 100) = 2, so a 240-pixel-wide bitmap shows
+            ' rotateperline sizes its box by displayratio(192) = 2, so a 240-pixel-wide bitmap shows
             ' 120 wide.
             bmp_insert(currentpict).SetResolution(192, 192)
 

@@ -379,8 +379,7 @@ Partial Public Class Form1
         ' Locking as 24bppRgb makes GDI+ supply three bytes per pixel whatever the source format,
         ' so each row copies w * 3 bytes.
         Dim bmpdata1 As BitmapData = bmp.LockBits(rect1, Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format24bppRgb)
-        Dim p1 As IntPtr = bmpdata1.Scan0
-        Dim a1 As Long = p1.ToInt64
+        Dim a1 As Long = bmpdata1.Scan0.ToInt64
         Dim l As Integer
         Dim spos1 As Integer
         Dim dpos1 As Integer

@@ -116,12 +116,7 @@ Partial Public Class Form1
         If System.IO.File.Exists(filename) Then
 
             If filecreated = True Then
-                Dim msg, caption As String
-                Dim result As System.Windows.Forms.DialogResult
-                msg = filename & " file already exists.  OK to overwrite the file?"
-                caption = "Overwrite File"
-                result = MessageBox.Show(msg, caption, MessageBoxButtons.OKCancel, MessageBoxIcon.Question)
-                If result = Windows.Forms.DialogResult.Cancel Then
+                If MessageBox.Show(filename & " file already exists.  OK to overwrite the file?", "Overwrite File", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 End If
             End If

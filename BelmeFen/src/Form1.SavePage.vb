@@ -47,7 +47,6 @@ Partial Public Class Form1
         Dim alpha As Integer
         Dim aa As Integer
         Dim pResizedImageSRect As Rectangle
-        Dim svar As Single
 
         Dim ColorMatrixElements()() As Single
 
@@ -80,8 +79,8 @@ Partial Public Class Form1
                 ' Factor from window units to page-image pixels, used on both axes. A 300 dpi page
                 ' at a scaling of 2 gives 300 / 100 / 2 = 1.5, so a picture at Left 100 lands at
                 ' pixel 150.
-                hresipfactor = 1.0! * (ip.HorizontalResolution) / 100.0! / scaling  'get scaling factor between draw res = window size (eg 150 dpi = 150 %) and original resolution of image on screen
-                vresipfactor = 1.0! * (ip.VerticalResolution) / 100.0! / scaling
+                hresipfactor = ip.HorizontalResolution / 100.0! / scaling  'get scaling factor between draw res = window size (eg 150 dpi = 150 %) and original resolution of image on screen
+                vresipfactor = ip.VerticalResolution / 100.0! / scaling
 
                 d = Val(wininfo(layerpict, 2))
 
@@ -214,9 +213,7 @@ Partial Public Class Form1
 
                         ' AdjustableArrowCap sizes are in multiples of pen width, so the head is 4
                         ' widths wide and long and grows with thicker pens.
-                        svar = 4.0
-
-                        linecapz = New AdjustableArrowCap(svar * 1.0, svar)
+                        linecapz = New AdjustableArrowCap(4, 4)
                         SPen(layerpict).CustomEndCap = linecapz
                         bmGraphics1.DrawLine(SPen(layerpict), Ax, Ay, Ex1, Ey) 'arrow head pos changes with line direction
 
